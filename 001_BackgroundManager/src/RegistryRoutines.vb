@@ -73,7 +73,7 @@ Module RegistryRoutines
     ''' Every sync setting is a value under this subkey of HKEY_CURRENT_USER, so each Windows user
     ''' keeps separate settings.
     ''' </summary>
-    Private Const PersonalCRM1 As String = "Software\syveVel4ACTOutlook"
+    Private Const PersonalCRM1 As String = "Software\123Sync4ACTOutlook"
     Private Const Our_Home_Directory As String = "HomeDir"
     Private Const Our_Backgrnd_Proc_Flg As String = "Our_Backgrnd_Proc_Flg"
     Private Const SyncFreaquencyOption As String = "SyncFrequency"
