@@ -82,7 +82,7 @@ Public Class BackgroundManagerTests
         Set_Registry_Data(10, 1)
         Set_Registry_Data(6, DateAdd(DateInterval.Minute, -1, Now))
 
-        Dim messages = Messages_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty))
+        Dim messages = Dialogs_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty))
 
         Assert.Empty(messages)
         Assert.Equal("1", Get_Application_Registry_Data(1))
@@ -105,20 +105,20 @@ Public Class BackgroundManagerTests
         ' A background run still going: nothing is started, the next due time is set.
         Set_Registry_Data(1, 1)
         Set_Registry_Data(6, DateAdd(DateInterval.Minute, -1, Now))
-        Assert.Empty(Messages_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty)))
+        Assert.Empty(Dialogs_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty)))
         Assert.True(Due_Time() > Now)
 
         ' The processor disabled: nothing is started either.
         Set_Registry_Data(1, 0)
         Set_Registry_Data(10, 0)
         Set_Registry_Data(6, DateAdd(DateInterval.Minute, -1, Now))
-        Assert.Empty(Messages_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty)))
+        Assert.Empty(Dialogs_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty)))
         Assert.Equal("0", Get_Application_Registry_Data(1))
 
         ' Enabled, but the main program is not in HomeDir: the code's own message.
         Set_Registry_Data(10, 1)
         Set_Registry_Data(6, DateAdd(DateInterval.Minute, -1, Now))
-        Dim messages = Messages_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty))
+        Dim messages = Dialogs_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty))
         Assert.Equal({"Error on Run_File_In_Windows. File: " & strHome & "\QuabeRel.exe does not exist."}, messages)
     End Sub
 

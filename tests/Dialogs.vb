@@ -1,19 +1,30 @@
 Imports System.Reflection
 
-' The programs report through MsgBox; a test reads and closes every message box that an action
-' shows, so that it neither waits for a click nor misses what the program said.
+' The programs report through MsgBox and ask through modal forms. A test runs an action while a
+' timer reads and closes every message box it shows and hands each other modal form to the
+' test's answer (or closes it), so that nothing waits for a click; the texts of the message
+' boxes and the names of the forms come back in the order they were shown.
 Friend Module Dialogs
 
-    Function Messages_Shown(ByVal action As Action) As List(Of String)
-        Dim texts As New List(Of String)
+    Function Dialogs_Shown(ByVal action As Action, Optional ByVal answer As Action(Of Form) = Nothing) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim handled As New HashSet(Of Form)
         Dim closer As New Timer With {.Interval = 100}
         AddHandler closer.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If handled.Contains(f) OrElse Not f.Modal Then Continue For
+                    handled.Add(f)
                     Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                     If text IsNot Nothing Then
-                        texts.Add(CStr(text.GetValue(f)))
+                        shown.Add(CStr(text.GetValue(f)))
                         f.Close()
+                    Else
+                        shown.Add(f.Name)
+                        Dim form As Form = f
+                        f.BeginInvoke(Sub()
+                                          If answer Is Nothing Then form.Close() Else answer(form)
+                                      End Sub)
                     End If
                 Next
             End Sub
@@ -23,7 +34,7 @@ Friend Module Dialogs
         Finally
             closer.Stop()
         End Try
-        Return texts
+        Return shown
     End Function
 
 End Module

@@ -270,7 +270,7 @@ Option Explicit On
 	End Property
 	Public Property UserRegistry10() As String
 		Get
-			UserRegistry10 = Get_Registration_Data(110)
+			UserRegistry10 = Get_Registration_Data(10)
 
 		End Get
 		Set(ByVal strNewValue As String)

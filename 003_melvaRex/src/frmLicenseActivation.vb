@@ -846,7 +846,7 @@ Retry:
             strSN = Get_Registration_Data(500)
             strSN = Mid(strSN, 1, 5) & "-" & Mid(strSN, 6, 4) & "-" & Mid(strSN, 10, 4) & "-" & Mid(strSN, 14, 4)
 
-            Set_Registration_Data(1, clean_up_license(txtLicenseNumber.Text))
+            Set_Registration_Data(1, clean_up_license(strLicense))
 
             Dim f As New frmHelpBrowser
             strManualRegURL = Our_Registration_Page & "?serialnumber=" & strSN & "&product=" & Software_Heading & "&licensenumber=" & strLicense
