@@ -1,0 +1,310 @@
+' Stand-in for the ACT! framework (Act.Framework, Act.Shared), the host CRM, which is not to be
+' had here and is not rebuilt. Its database is the .pad file the user picks, here a plain XML
+' file (see Sample.pad beside this file): users with their passwords and their own contact
+' records, the contact field descriptors, contacts with their field values, groups with their
+' hierarchy and members, activities, notes and histories. LogOn reads the file and refuses a user
+' or password it doesn't hold; changes are written back to it. Only the members the program
+' calls are here.
+Option Strict Off
+Imports System.Xml.Linq
+
+Namespace Act.Framework
+
+    Public Class ActFramework
+
+        Friend Document As XDocument
+        Friend strFile As String
+        Friend strUser As String
+
+        Public Sub LogOn(ByVal strDatabase As String, ByVal strUserName As String, ByVal strPassword As String)
+            Dim doc As XDocument = XDocument.Load(strDatabase)
+            Dim user As XElement = doc.Root.Element("Users").Elements("User").FirstOrDefault(
+                Function(u) String.Equals(CStr(u.@name), strUserName, StringComparison.OrdinalIgnoreCase))
+            If user Is Nothing OrElse CStr(user.@password) <> strPassword Then
+                Throw New UnauthorizedAccessException("Invalid user name or password for " & strDatabase & ".")
+            End If
+            Document = doc
+            strFile = strDatabase
+            strUser = user.@name
+        End Sub
+
+        Public ReadOnly Property IsLoggedOn As Boolean
+            Get
+                Return Document IsNot Nothing
+            End Get
+        End Property
+
+        Public Sub LogOff()
+            Document = Nothing
+        End Sub
+
+        Public ReadOnly Property Contacts As Contacts.ContactManager
+            Get
+                Return New Contacts.ContactManager(Me)
+            End Get
+        End Property
+
+        Public ReadOnly Property Groups As Groups.GroupManager
+            Get
+                Return New Groups.GroupManager(Me)
+            End Get
+        End Property
+
+        Friend Sub Save()
+            Document.Save(strFile)
+        End Sub
+
+    End Class
+
+End Namespace
+
+Namespace Act.Framework.Contacts
+
+    Public Class ContactManager
+
+        Private ReadOnly Framework As ActFramework
+
+        Friend Sub New(ByVal framework As ActFramework)
+            Me.Framework = framework
+        End Sub
+
+        Public Function GetContactFieldDescriptors() As ContactFieldDescriptor()
+            Return Framework.Document.Root.Element("Fields").Elements("Field").Select(
+                Function(f) New ContactFieldDescriptor(f.@name, f.@displayName, CInt(f.@type))).ToArray()
+        End Function
+
+        ' The contact record of the user who logged on.
+        Public Function GetMyRecord() As Contact
+            Dim user As XElement = Framework.Document.Root.Element("Users").Elements("User").First(Function(u) u.@name = Framework.strUser)
+            Return New ContactList(Framework, {user.@contact}).First()
+        End Function
+
+        ' The contact records of the database's users.
+        Public Function GetContactsUsers(ByVal sortCriteria As Object) As ContactList
+            Return New ContactList(Framework, Framework.Document.Root.Element("Users").Elements("User").Select(Function(u) u.@contact))
+        End Function
+
+        Public Function CreateContact() As Contact
+            Dim element As New XElement("Contact", New XAttribute("id", Guid.NewGuid().ToString()))
+            Framework.Document.Root.Element("Contacts").Add(element)
+            Return New Contact(Framework, element)
+        End Function
+
+    End Class
+
+    Public Class ContactFieldDescriptor
+
+        Public ReadOnly Property Name As String
+        Public ReadOnly Property DisplayName As String
+        Public ReadOnly Property ACTFieldType As Integer
+
+        Friend Sub New(ByVal strName As String, ByVal strDisplayName As String, ByVal iType As Integer)
+            Name = strName
+            DisplayName = strDisplayName
+            ACTFieldType = iType
+        End Sub
+
+    End Class
+
+    Public Class Contact
+
+        Private ReadOnly Framework As ActFramework
+        Friend ReadOnly Element As XElement
+
+        Friend Sub New(ByVal framework As ActFramework, ByVal element As XElement)
+            Me.Framework = framework
+            Me.Element = element
+        End Sub
+
+        Public ReadOnly Property ID As Guid
+            Get
+                Return New Guid(CStr(Element.@id))
+            End Get
+        End Property
+
+        Public ReadOnly Property FullName As String
+            Get
+                Return Element.Elements("Value").Where(Function(v) v.@field = "TBL_CONTACT.FULLNAME").Select(Function(v) v.Value).FirstOrDefault()
+            End Get
+        End Property
+
+        Public ReadOnly Property LastModified As Date
+            Get
+                Return If(Element.@lastModified Is Nothing, Date.MinValue, Xml.XmlConvert.ToDateTime(Element.@lastModified, Xml.XmlDateTimeSerializationMode.Local))
+            End Get
+        End Property
+
+        ' Writes the contact back to the database, stamped with the time of the change.
+        Public Sub Update()
+            Element.SetAttributeValue("lastModified", Now)
+            Framework.Save()
+        End Sub
+
+    End Class
+
+    Public Class ContactList
+        Implements IEnumerable(Of Contact)
+
+        Private ReadOnly Items As List(Of Contact)
+
+        Friend Sub New(ByVal framework As ActFramework, ByVal ids As IEnumerable(Of String))
+            Dim contacts As IEnumerable(Of XElement) = framework.Document.Root.Element("Contacts").Elements("Contact")
+            Items = ids.Select(Function(id) contacts.FirstOrDefault(Function(c) String.Equals(c.@id, id, StringComparison.OrdinalIgnoreCase))) _
+                       .Where(Function(c) c IsNot Nothing).Select(Function(c) New Contact(framework, c)).ToList()
+        End Sub
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return Items.Count
+            End Get
+        End Property
+
+        Public Function GetEnumerator() As IEnumerator(Of Contact) Implements IEnumerable(Of Contact).GetEnumerator
+            Return Items.GetEnumerator()
+        End Function
+
+        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return Items.GetEnumerator()
+        End Function
+
+    End Class
+
+End Namespace
+
+Namespace Act.Framework.Activities
+
+    Public Class Activity
+
+        Friend ReadOnly Element As XElement
+
+        Friend Sub New(ByVal element As XElement)
+            Me.Element = element
+        End Sub
+
+        Public ReadOnly Property ActivityId As Guid
+            Get
+                Return New Guid(CStr(Element.@id))
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
+
+Namespace Act.Framework.Groups
+
+    Public Class GroupManager
+
+        Private ReadOnly Framework As ActFramework
+
+        Friend Sub New(ByVal framework As ActFramework)
+            Me.Framework = framework
+        End Sub
+
+        Public Function GetGroupFieldDescriptor(ByVal strName As String) As GroupFieldDescriptor
+            Return New GroupFieldDescriptor(strName)
+        End Function
+
+        ' Every group, sorted by the first criterion when it is the hierarchy level.
+        Public Function GetGroups(ByVal criteria() As Act.Shared.Collections.SortCriteria) As GroupList
+            Dim groups As List(Of Group) = Framework.Document.Root.Element("Groups").Elements("Group").Select(Function(g) New Group(g)).ToList()
+            If criteria IsNot Nothing AndAlso criteria.Length > 0 AndAlso criteria(0).Descriptor IsNot Nothing AndAlso criteria(0).Descriptor.Name = "TBL_GROUP.HIERLEVEL" Then
+                groups = If(criteria(0).Direction = ComponentModel.ListSortDirection.Ascending,
+                            groups.OrderBy(Function(g) g.HierarchyLevel), groups.OrderByDescending(Function(g) g.HierarchyLevel)).ToList()
+            End If
+            Return New GroupList(groups)
+        End Function
+
+    End Class
+
+    Public Class GroupFieldDescriptor
+
+        Public ReadOnly Property Name As String
+
+        Friend Sub New(ByVal strName As String)
+            Name = strName
+        End Sub
+
+    End Class
+
+    Public Class Group
+
+        Friend ReadOnly Element As XElement
+
+        Friend Sub New(ByVal element As XElement)
+            Me.Element = element
+        End Sub
+
+        Public ReadOnly Property ID As Guid
+            Get
+                Return New Guid(CStr(Element.@id))
+            End Get
+        End Property
+
+        Public ReadOnly Property Name As String
+            Get
+                Return Element.@name
+            End Get
+        End Property
+
+        ' Guid.Empty for a group at the top.
+        Public ReadOnly Property ParentID As Guid
+            Get
+                Return If(Element.@parent Is Nothing, Guid.Empty, New Guid(CStr(Element.@parent)))
+            End Get
+        End Property
+
+        ' 0 at the top, one more for each parent above.
+        Public ReadOnly Property HierarchyLevel As Integer
+            Get
+                Dim iLevel As Integer = 0
+                Dim parent As XElement = Element
+                Do While parent.@parent IsNot Nothing
+                    Dim strParent As String = parent.@parent
+                    parent = Element.Parent.Elements("Group").First(Function(g) g.@id = strParent)
+                    iLevel += 1
+                Loop
+                Return iLevel
+            End Get
+        End Property
+
+    End Class
+
+    Public Class GroupList
+        Implements IEnumerable(Of Group)
+
+        Private ReadOnly Items As List(Of Group)
+
+        Friend Sub New(ByVal items As List(Of Group))
+            Me.Items = items
+        End Sub
+
+        Public Function GetEnumerator() As IEnumerator(Of Group) Implements IEnumerable(Of Group).GetEnumerator
+            Return Items.GetEnumerator()
+        End Function
+
+        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return Items.GetEnumerator()
+        End Function
+
+    End Class
+
+End Namespace
+
+Namespace Act.Shared.Collections
+
+    Public Class SortCriteria
+
+        Friend ReadOnly Descriptor As Act.Framework.Groups.GroupFieldDescriptor
+        Friend ReadOnly Direction As ComponentModel.ListSortDirection
+
+        ' The direction may hold a value outside ListSortDirection (the caller converts a
+        ' SortOrder); anything but Ascending sorts descending.
+        Public Sub New(ByVal descriptor As Object, ByVal direction As ComponentModel.ListSortDirection)
+            Me.Descriptor = TryCast(descriptor, Act.Framework.Groups.GroupFieldDescriptor)
+            Me.Direction = direction
+        End Sub
+
+    End Class
+
+End Namespace
