@@ -1432,5 +1432,33 @@ Err_Set_Counters_The_Same_As_User:
         GoTo Err_Set_Counters_The_Same_As_User_Exit
     End Sub
 
+    ''' <summary>
+    ''' The quoted literal for an ADO Find criterion such as "Outlook_EntryID = " & the result: the
+    ''' value in single quotes, with each quote inside it doubled.
+    ''' </summary>
+    Public Function Search_String_Quote_Fixer(ByVal strSearch As String) As String
+        Return "'" & Replace(strSearch & "", "'", "''") & "'"
+    End Function
+
+    ''' <summary>
+    ''' Writes a new updater date to the user's row: with bit 1 of iWhich the contacts date
+    ''' (Conversion_Date), with bit 2 the activities date (ActivitiesUpdaterDate). When that user is
+    ''' on screen, the form's contacts date follows, so saving the user's settings keeps it.
+    ''' </summary>
+    Public Sub Update_Conversion_Date_For_User(ByVal strUserID As String, ByVal dNew As Date, ByVal iWhich As Updater_DB_Contacts)
+        Dim rstUser As New ADODB.Recordset
+        If Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "Update Conversion Date For User", rstUser) <> 1 Then Exit Sub
+        rstUser.Index = "ACT_Item_ID"
+        rstUser.Seek(strUserID, ADODB.SeekEnum.adSeekFirstEQ)
+        If Not rstUser.EOF Then
+            If iWhich And Updater_DB_Contacts.Update_Contacts_Date Then rstUser.Fields("Conversion_Date").Value = dNew
+            If iWhich And Updater_DB_Contacts.Update_Activities_Date Then rstUser.Fields("ActivitiesUpdaterDate").Value = dNew
+            rstUser.Update()
+        End If
+        Close_Records(rstUser)
+        If (iWhich And Updater_DB_Contacts.Update_Contacts_Date) <> 0 AndAlso frmMainInterface IsNot Nothing AndAlso frmMainInterface.txtCurrentUserID.Text = strUserID Then
+            frmMainInterface.dContactUpdaterDate.Value = dNew
+        End If
+    End Sub
 
 End Module

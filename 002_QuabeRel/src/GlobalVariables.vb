@@ -47,6 +47,26 @@ Module GlobalVariables
     End Enum
 
     ''' <summary>
+    ''' Outlook user property types. Text, number and date keep the numbers stored in Outlook_Fields
+    ''' (1, 3 and 5); the others follow Outlook's own numbers where it has them.
+    ''' </summary>
+    Public Enum Olly_Fields
+        olText = 1
+        olNumber = 3
+        olDate = 5
+        olBoolean = 6
+        olDuration = 7
+        olPercent = 12
+        olCurrency = 14
+        olDateTime = 15
+        olSmartDate = 16
+    End Enum
+
+    Public Our_License_Manager As melvaRex.Melritra54123
+    Public Software_Heading As String
+    Public Reseller_Page_Name As String
+
+    ''' <summary>
     ''' No explicit values, so the members are numbered 0 to 5 in listing order. Inserting or
     ''' reordering a member changes the number of every member after it, and any number saved
     ''' earlier would then read as a different comparer.

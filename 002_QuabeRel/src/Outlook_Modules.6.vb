@@ -281,7 +281,7 @@ Does_Task_Exist_By_EntryID_Exit:
         Exit Function
 Does_Task_Exist_By_EntryID_Error:
         ' The error path returns False, so a failed search reads the same as "not synced".
-        PCRM_Status_Handling_Module("Error on Does_Task_Exist_By_EntryID. Error: " & Err.Description)
+        PCRM_Status_Handling_Module("Error on Does_Task_Exist_By_EntryID. Error: " & Err.Description, True, 0)
         Resume Does_Task_Exist_By_EntryID_Exit
 
     End Function
@@ -312,7 +312,7 @@ Does_Task_Exist_By_EntryID_Exit:
 
         Exit Function
 Does_Task_Exist_By_EntryID_Error:
-        PCRM_Status_Handling_Module("Error on Does_Task_Exist_By_EntryID. Error: " & Err.Description)
+        PCRM_Status_Handling_Module("Error on Does_Task_Exist_By_EntryID. Error: " & Err.Description, True, 0)
         Resume Does_Task_Exist_By_EntryID_Exit
 
     End Function

@@ -10,7 +10,7 @@ Module Set_Licensing_Parameters
         '''''''' Section to put the ThinClient Variables into the License Manager 
 
         Section_ID = "0002"
-        Our_License_Manager.HostToConnectTo = "203.0.113.10"
+        Our_License_Manager.HostToConnectTo = System.Configuration.ConfigurationManager.AppSettings("LicenseServerHost")
 
         Section_ID = "0003"
         Our_License_Manager.PortNumber = 80

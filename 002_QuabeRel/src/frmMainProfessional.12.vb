@@ -100,7 +100,7 @@ Partial Friend Class frmMainProfessional
           ' there unless its text equals a switch.
           strBackgroundFilename = My.Application.CommandLineArgs.Item(sing_Command_Line + 1)
           If System.IO.File.Exists(strBackgroundFilename) = False Then
-            LORVITEC_Status_Handling_Module("File on command line: " & strBackgroundFilename & " does not exist. Exiting!", True, 1)
+            PCRM_Status_Handling_Module("File on command line: " & strBackgroundFilename & " does not exist. Exiting!", True, 1)
             End
           End If
 
@@ -129,7 +129,7 @@ Partial Friend Class frmMainProfessional
 Command_Line_exit:
     Exit Sub
 Command_Line_err:
-    LORVITEC_Status_Handling_Module("Error on command line: " & Command(), True, 1)
+    PCRM_Status_Handling_Module("Error on command line: " & Command(), True, 1)
     Resume Command_Line_exit
   End Sub
   Private Sub MenuItem2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -142,6 +142,11 @@ Err_Renamed:
 
         If bolDebug_Mode Then MsgBox("Retrieving Installation Directory")
         Installation_Directory = Get_Application_Registry_Data(7)
+        ' HomeDir is what an installer writes; where it is empty, this program's own folder is stored.
+        If Len(Installation_Directory) = 0 Then
+            Installation_Directory = My.Application.Info.DirectoryPath & "\"
+            Set_Registry_Data(7, Installation_Directory)
+        End If
         ' Adds a trailing backslash so file names can be appended directly, e.g. "C:\App" becomes
         ' "C:\App\" and the help file becomes "C:\App\123Sync2008help.chm".
         If Strings.Right(Installation_Directory, 1) <> "\" Then

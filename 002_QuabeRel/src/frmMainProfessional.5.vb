@@ -188,7 +188,7 @@ Error_Handler:
         Our_License_Manager.varLicense_Prime_Number = 277
 
         Call Our_License_Manager.Enter_License()
-        If Our_License_Manager.Is_License_Valid = licStatus.licRegistered Then
+        If Our_License_Manager.Is_License_Valid = melvaRex.Melritra54123.licStatus.licRegistered Then
             bolValidation = True
         Else
             bolValidation = False

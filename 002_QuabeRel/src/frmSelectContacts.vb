@@ -123,15 +123,15 @@ Friend Class frmSelectContacts
                 End If
 
                 Select Case ComboConversionType.SelectedIndex
-                    Case SyncTypes.Synchronize_All
+                    Case ContactFilterType.ConvertAllContacts
                         txtSelectionCriteria.Text = "Synchronize All" & vbNewLine & strPrivateRecords & vbNewLine & strMatchRecordManager
 
                         rsMsg.Close()
 
                         'Display Selected Contacts
-                        List_Selected_2005Contacts(SyncTypes.Synchronize_All, "", ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
+                        List_Selected_2005Contacts(ContactFilterType.ConvertAllContacts, "", ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
 
-                    Case SyncTypes.Synchronize_Calendar_Only
+                    Case ContactFilterType.ConvertCalendarOnly
                         Dim bolIncludeRecordsWithCalendar As Boolean
                         bolIncludeRecordsWithCalendar = True
 
@@ -142,9 +142,9 @@ Friend Class frmSelectContacts
                         Call Create_Calendar_Conversion_Array(txtUserSelectedID.Text, bolIncludePrivateActivites, bolIncludePrivateContacts, bolMatchRecordManager)
 
                         'Display Selected Contacts
-                        List_Selected_2005Contacts(SyncTypes.Synchronize_Calendar_Only, strFilterLabel, ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
+                        List_Selected_2005Contacts(ContactFilterType.ConvertCalendarOnly, strFilterLabel, ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
 
-                    Case SyncTypes.Synchronize_ACT_Group
+                    Case ContactFilterType.ConvertGroupsOnly
                         ' Every field a branch needs has to be read before rsMsg is closed,
                         ' because closed recordset fields cannot be read.
                         strConvertGroupName = rsMsg.Fields("Conversion_Group_ID").Value
@@ -162,18 +162,18 @@ Friend Class frmSelectContacts
 
                             ListContacts.Items.Clear()
                             'Display Selected Contacts
-                            List_Selected_2005Contacts(SyncTypes.Synchronize_ACT_Group, strFilterLabel, ActUserName, ActUserPassword, strConvertGroupName, "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
+                            List_Selected_2005Contacts(ContactFilterType.ConvertGroupsOnly, strFilterLabel, ActUserName, ActUserPassword, strConvertGroupName, "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
                         End If
 
-                    Case SyncTypes.Synchronize_Only_Private
+                    Case ContactFilterType.ConvertOnlyPrivate
                         txtSelectionCriteria.Text = "Synchronize Private contacts only."
                         rsMsg.Close()
 
                         ListContacts.Items.Clear()
                         'Display Selected Contacts
-                        List_Selected_2005Contacts(SyncTypes.Synchronize_Only_Private, strFilterLabel, ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
+                        List_Selected_2005Contacts(ContactFilterType.ConvertOnlyPrivate, strFilterLabel, ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
 
-                    Case SyncTypes.Synchronize_From_File
+                    Case ContactFilterType.ConvertFromFile
                         Dim strConvertFromFilename As String
 
                         strConvertFromFilename = Check_For_DBNull_String_With_Value(rsMsg.Fields("Convert_Filename_File").Value)
@@ -186,12 +186,12 @@ Friend Class frmSelectContacts
                         ' replaced with the failure message.
                         If System.IO.File.Exists(strConvertFromFilename) = True Then
                             'Display Selected Contacts
-                            List_Selected_2005Contacts(SyncTypes.Synchronize_From_File, strFilterLabel, ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", strConvertFromFilename)
+                            List_Selected_2005Contacts(ContactFilterType.ConvertFromFile, strFilterLabel, ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", strConvertFromFilename)
                         Else
                             txtSelectionCriteria.Text = "Synchronization FAILED of Contacts from File: " & strConvertFromFilename & ". FILE NOT FOUND."
                         End If
 
-                    Case SyncTypes.Synchronize_From_Lookup
+                    Case ContactFilterType.ConvertFromLookup
                         ' All five lookup settings are read here, before the Close on the line
                         ' below.
                         strConvertLookupMatchKey = rsMsg.Fields("Convert_Lookup_ACT_Field_ID").Value
@@ -205,9 +205,9 @@ Friend Class frmSelectContacts
 
                         ListContacts.Items.Clear()
                         'Display Selected Contacts
-                        List_Selected_2005Contacts(SyncTypes.Synchronize_From_Lookup, strFilterLabel, ActUserName, ActUserPassword, "", strConvertLookupMatchKey, strConvertLookupCompKey, strConvertLookupValue, bolListPrivateRecords, Convert_Lookup_ACT_Field_Type, "")
+                        List_Selected_2005Contacts(ContactFilterType.ConvertFromLookup, strFilterLabel, ActUserName, ActUserPassword, "", strConvertLookupMatchKey, strConvertLookupCompKey, strConvertLookupValue, bolListPrivateRecords, Convert_Lookup_ACT_Field_Type, "")
 
-                    Case SyncTypes.Do_Not_Process
+                    Case ContactFilterType.DonotConvert
                         txtSelectionCriteria.Text = "No Contact Sync Selected."
                         rsMsg.Close()
                         ListContacts.Items.Clear()

@@ -77,6 +77,8 @@ Namespace ADODB
             s = Regex.Replace(s, "\s+WITH\s+COMPRESSION", "", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "(CHARACTER\s*\(\s*\d+\s*\))", "$1 COLLATE NOCASE", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "^CREATE\s+INDEX\s+(.*?)\s+WITH\s+PRIMARY$", "CREATE UNIQUE INDEX $1", RegexOptions.IgnoreCase)
+            ' SQLite's index names are the database's, Jet's the table's: the table's name is added.
+            s = Regex.Replace(s, "^CREATE\s+(UNIQUE\s+)?INDEX\s+(\w+)\s+ON\s+(\w+)", "CREATE $1INDEX $2_$3 ON $3", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "^DELETE\s+\*\s+FROM", "DELETE FROM", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, "\bSET\s+\w+\.", "SET ", RegexOptions.IgnoreCase)
             s = Regex.Replace(s, """((?:[^""]|"""")*)""", Function(q) "'" & q.Groups(1).Value.Replace("""""", """").Replace("'", "''") & "'")
