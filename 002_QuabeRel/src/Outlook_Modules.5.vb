@@ -182,12 +182,10 @@ Partial Module Outlook_Modules
             User_Database_Settings(iUserIndex).bolSyncCalendarAddNewOutlookToACT = .Fields("SyncAddNewOutlookActivitiesToACT").Value
             User_Database_Settings(iUserIndex).bolSyncCalendarUpdateACTFromOutlook = .Fields("SynUpdateACTActivitiesFromOutlook").Value
             User_Database_Settings(iUserIndex).bolSyncTasks = .Fields("SyncTasks").Value
-            ' Tasks read the same remove, add and update columns as the calendar, so one saved
-            ' setting drives both areas and they cannot differ.
-            User_Database_Settings(iUserIndex).bolSyncTasksRemoveACTWhenRemovedInOutlook = .Fields("SyncRemoveACTActivitiesWhenDelInOutlook").Value
-            User_Database_Settings(iUserIndex).bolSyncTasksRemoveOutlookWhenRemovedInACT = .Fields("SyncRemoveOutlookActivitiesWhenDeletedInACT").Value
-            User_Database_Settings(iUserIndex).bolSyncTasksAddNewOutlookToACT = .Fields("SyncAddNewOutlookActivitiesToACT").Value
-            User_Database_Settings(iUserIndex).bolSyncTasksUpdateACTFromOutlook = .Fields("SynUpdateACTActivitiesFromOutlook").Value
+            User_Database_Settings(iUserIndex).bolSyncTasksRemoveACTWhenRemovedInOutlook = .Fields("SyncTasksRemoveInACTWhenRemInOutlook").Value
+            User_Database_Settings(iUserIndex).bolSyncTasksRemoveOutlookWhenRemovedInACT = .Fields("SyncTasksRemoveInOutlookWhenRemInACT").Value
+            User_Database_Settings(iUserIndex).bolSyncTasksAddNewOutlookToACT = .Fields("SyncTasksAddFromOutlook").Value
+            User_Database_Settings(iUserIndex).bolSyncTasksUpdateACTFromOutlook = .Fields("SyncTasksUpdateACTFromOutlook").Value
             User_Database_Settings(iUserIndex).bolSyncJournal = .Fields("SyncJournal").Value
             User_Database_Settings(iUserIndex).bolSyncJournalAddToACTFromOutlook = .Fields("SyncJournalAddFromOutlook").Value
             User_Database_Settings(iUserIndex).bolSyncJournalRemoveACTWhenRemovedInOutlook = .Fields("SyncJournalRemoveInACTWhenRemInOutlook").Value

@@ -334,9 +334,9 @@ AnErrorHasOccured:
 
         Dim lngRootKey As Integer
         lngRootKey = HKEY_CURRENT_USER
-        ' The value is read back as text, so a DWORD 1 arrives as "1". Under Option Strict Off,
-        ' "1" = 1 compares as numbers and is True. Any other number gives 0.
-        If regQuery_A_Key(lngRootKey, PersonalCRM1, Activity_Name) = 1 Then
+        ' The value is read back as text, so a DWORD 1 arrives as "1". Val makes it a number, and a
+        ' missing value ("") or any other number gives 0.
+        If Val(regQuery_A_Key(lngRootKey, PersonalCRM1, Activity_Name)) = 1 Then
             Get_Activities_Data = 1
         Else
             Get_Activities_Data = 0

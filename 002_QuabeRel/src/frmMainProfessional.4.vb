@@ -239,6 +239,10 @@ Err_Renamed:
 
             Our_License_Manager.UserRegistry5 = strCodeString
         End If
+        ' The history types to synchronize: key0 to key102, 1 when enabled.
+        For iHistoryType As Integer = 0 To 102
+            History_Enabled_Array(iHistoryType) = (Get_Activities_Data("key" & iHistoryType) = 1)
+        Next
         strMain_Error_Name = "1000051"
 
         ' The running-instance check is skipped in background mode.

@@ -57,6 +57,11 @@ nIndex:
         Err_Location = "OFL:2004" 'Another common place to screw up
 
         If p_Login.bolLoginSuccess = True Then
+            ' Credentials given in the retry dialog become the admin login that is saved below.
+            If p_Login.bolLoginPasswordChanged Then
+                ACT_Admin_Username = p_Login.strUsername
+                ACT_Admin_Password = p_Login.strPassword
+            End If
             ' If the login result claims success but the framework is not logged on, the function
             ' returns False without saving anything.
             If ACTFM.IsLoggedOn = False Then

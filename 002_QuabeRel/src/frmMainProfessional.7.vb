@@ -379,6 +379,25 @@ ErrorHandler:
             Me.chkDefaultAreaCode.Checked = rsDBSettings.Fields("bolUseDefaultAreaCode").Value
             Me.txtDefaultAreaCode.Text = Check_For_DBNull_String_With_Value((rsDBSettings.Fields("DefaultAreaCode").Value))
 
+            ' The login and the synchronization read the database-wide settings from here.
+            With Current_Database_Settings
+                .strDatabasePath = Me.txtDatabase.Text
+                .strAdminUsername = ACT_Admin_Username
+                .strAdminPassword = ACT_Admin_Password
+                .bolMergeAddressLines = Me.chkMergeAddressLines.Checked
+                .bolMergePhoneNumbers = Me.chkMergePhoneNumbers.Checked
+                .strExtensionPhone = Me.txtExtensionPhone.Text
+                .bolAddCountryCode = Me.chkAddCountryCode.Checked
+                .strCountryCode = Me.txtCountryCode.Text
+                .bolRemoveAreaCodeLeadingZeroes = Me.chkRemoveLeadingZeroes.Checked
+                .strSalesHeading = Me.txtSalesOpportunitiesHeader.Text
+                .strNotesHeading = Me.txtNotesHeading.Text
+                .strHistoryHeading = Me.txtHistoryHeading.Text
+                .iConvertGroupsToCategories = Me.ComboWhatToPutInCategories.SelectedIndex
+                .bolAreaCodeDefaultEnabled = Me.chkDefaultAreaCode.Checked
+                .strAreaCodeToUse = Me.txtDefaultAreaCode.Text
+            End With
+
         End If
         Close_Records(rsDBSettings)
 

@@ -64,7 +64,7 @@ Partial Class frmActivationError
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(384, 97)
+        Me.ClientSize = New System.Drawing.Size(384, 105)
         Me.ControlBox = False
         Me.Controls.Add(Me.btnIgnore)
         Me.Controls.Add(Me.btnRegisterManually)
