@@ -10,7 +10,11 @@ Public Class BackgroundManagerTests
     Private ReadOnly Manager As frmBackgroundManager
 
     Public Sub New()
-        Registry.CurrentUser.DeleteSubKeyTree("Software\123Sync4ACTOutlook", False)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\123Sync4ACTOutlook")
+            For Each strValue As String In {"HomeDir", "Our_Backgrnd_Proc_Flg", "SyncFrequency", "SyncTimeOfDayHours", "SyncTimeOfDayMinutes", "SyncTimeDueDate", "SyncBckEnabled"}
+                key.DeleteValue(strValue, False)
+            Next
+        End Using
         Set_Registry_Data(3, False)
         Set_Registry_Data(4, False)
         Manager = New frmBackgroundManager

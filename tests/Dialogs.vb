@@ -18,7 +18,8 @@ Friend Module Dialogs
                     Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                     If text IsNot Nothing Then
                         shown.Add(CStr(text.GetValue(f)))
-                        f.Close()
+                        ' A question is answered Yes; anything else is closed.
+                        If Find_Control(f, "Yes") Is Nothing Then f.Close() Else CType(Find_Control(f, "Yes"), Button).PerformClick()
                     Else
                         shown.Add(f.Name)
                         Dim form As Form = f
@@ -35,6 +36,16 @@ Friend Module Dialogs
             closer.Stop()
         End Try
         Return shown
+    End Function
+
+    ' The control of a form with this text, searched through its containers.
+    Function Find_Control(ByVal parent As Control, ByVal strText As String) As Control
+        For Each c As Control In parent.Controls
+            If c.Text = strText Then Return c
+            Dim inner As Control = Find_Control(c, strText)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
     End Function
 
 End Module

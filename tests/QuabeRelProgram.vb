@@ -1,0 +1,76 @@
+Imports System.IO
+Imports Microsoft.Win32
+Imports QuabeRel
+
+' Starts 002_QuabeRel once for the test run as a new user would: no settings in the registry, no
+' licence, an empty index database that the program asks for, and a copy of the sample ACT!
+' database. The dialogs of the first start are answered and kept for the tests to read.
+Friend Module QuabeRelProgram
+
+    Friend ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "qr-" & Guid.NewGuid().ToString("N"))
+    Friend ReadOnly Index_Database As String = Path.Combine(Folder, "2008SyncData.accdb")
+    Friend Main As frmMainProfessional
+    Friend Start_Dialogs As List(Of String)
+    Friend Start_Licence As melvaRex.Melritra54123.licStatus
+    Friend Start_Days_Left As Integer
+    Friend Const Anna As String = "00000000-0000-0000-0000-000000001000"
+
+    Sub Start()
+        If Main IsNot Nothing Then Exit Sub
+        Directory.CreateDirectory(Folder)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Folder, "local"))
+        For Each strKey As String In {"Software\123Sync4ACTOutlook", "Software\Microsoft\Active Setup\Installed Components"}
+            Registry.CurrentUser.DeleteSubKeyTree(strKey, False)
+        Next
+        Dim sqlite As New ProcessStartInfo("sqlite3", """" & Index_Database & """") With {.RedirectStandardInput = True, .UseShellExecute = False}
+        Using p As Process = Process.Start(sqlite)
+            p.StandardInput.Write(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "2008SyncData.sql")))
+            p.StandardInput.Close()
+            p.WaitForExit()
+        End Using
+        Main = New frmMainProfessional
+        Start_Dialogs = Dialogs_Shown(Sub() Main.Show(),
+            Sub(f As Form)
+                If TypeOf f Is frmWelcomeScreen Then
+                    CType(f, frmWelcomeScreen).btnContinue.PerformClick()
+                Else
+                    Find_Control(f, "2008SyncData.accdb").Text = Index_Database
+                    CType(Find_Control(f, "Open"), Button).PerformClick()
+                End If
+            End Sub)
+        Start_Licence = Our_License_Manager.Is_License_Valid()
+        Start_Days_Left = Our_License_Manager.Days_Until_Dead
+    End Sub
+
+    ' A fresh copy of the sample ACT! database.
+    Function Sample_Database() As String
+        Dim strCopy As String = Path.Combine(Folder, Guid.NewGuid().ToString("N") & ".pad")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Sample.pad"), strCopy)
+        Return strCopy
+    End Function
+
+    ' Browse's path: logs in to a fresh sample database as its administrator, given in the retry
+    ' dialog, and sets the program up for it.
+    Function Log_In_To_Sample() As List(Of String)
+        ACT_Admin_Username = ""
+        ACT_Admin_Password = ""
+        Dim strDatabase As String = Sample_Database()
+        Return Dialogs_Shown(Sub() Assert.True(Main.Open_New_ACT_Database_Login_And_Set_All_Fields(strDatabase, False)), AddressOf Give_Admin_Login)
+    End Function
+
+    Sub Give_Admin_Login(ByVal f As Form)
+        Dim login As frmValidateUser = f
+        login.txtUsername.Text = "Anna Admin"
+        login.txtPassword.Text = "admin"
+        login.btnOK.PerformClick()
+    End Sub
+
+    ' One value of the index database, read with the program's own recordset.
+    Function Stored(ByVal strTable As String, ByVal strColumn As String) As Object
+        Dim rst As New ADODB.Recordset
+        Open_Records(strTable, ADODB.CursorLocationEnum.adUseServer, "test", rst)
+        Stored = rst.Fields(strColumn).Value
+        Close_Records(rst)
+    End Function
+
+End Module
