@@ -162,7 +162,7 @@ Friend Class frmSelectContacts
 
                             ListContacts.Items.Clear()
                             'Display Selected Contacts
-                            List_Selected_2005Contacts(ContactFilterType.ConvertGroupsOnly, strFilterLabel, ActUserName, ActUserPassword, strConvertGroupName, "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
+                            List_Selected_2005Contacts(ContactFilterType.ConvertGroupsOnly, strFilterLabel, ActUserName, ActUserPassword, strConvertGroupName, "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "", bolConvertGroupSubgroups)
                         End If
 
                     Case ContactFilterType.ConvertOnlyPrivate
@@ -238,8 +238,8 @@ ErrorHandler2:
 	Private Sub frmSelectContacts_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim LoopC As Integer
 		On Error GoTo ErrorHandler2
-		Me.ListContacts.Visible = False
-		Me.ListContacts2.Visible = True
+		Me.ListContacts.Visible = True
+		Me.ListContacts2.Visible = False
 
 		Me.Visible = True
 		' An evaluation license with no quota left only gets a status message. Loading still

@@ -50,6 +50,12 @@ Namespace Act.Framework
             End Get
         End Property
 
+        Public ReadOnly Property Activities As Activities.ActivityManager
+            Get
+                Return New Activities.ActivityManager(Me)
+            End Get
+        End Property
+
         Friend Sub Save()
             Document.Save(strFile)
         End Sub
@@ -82,6 +88,11 @@ Namespace Act.Framework.Contacts
         ' The contact records of the database's users.
         Public Function GetContactsUsers(ByVal sortCriteria As Object) As ContactList
             Return New ContactList(Framework, Framework.Document.Root.Element("Users").Elements("User").Select(Function(u) u.@contact))
+        End Function
+
+        ' Every contact, in the order the database holds them.
+        Public Function GetContacts(ByVal sortCriteria As Object) As ContactList
+            Return New ContactList(Framework, Framework.Document.Root.Element("Contacts").Elements("Contact").Select(Function(c) CStr(c.@id)))
         End Function
 
         Public Function CreateContact() As Contact
@@ -125,6 +136,35 @@ Namespace Act.Framework.Contacts
         Public ReadOnly Property FullName As String
             Get
                 Return Element.Elements("Value").Where(Function(v) v.@field = "TBL_CONTACT.FULLNAME").Select(Function(v) v.Value).FirstOrDefault()
+            End Get
+        End Property
+
+        ' The value of a field (TBL_CONTACT.* name), "" when it has none.
+        Public Property Fields(ByVal strField As String) As String
+            Get
+                Dim v As XElement = Element.Elements("Value").FirstOrDefault(Function(e) String.Equals(e.@field, strField, StringComparison.OrdinalIgnoreCase))
+                Return If(v Is Nothing, "", v.Value)
+            End Get
+            Set(ByVal value As String)
+                Dim v As XElement = Element.Elements("Value").FirstOrDefault(Function(e) String.Equals(e.@field, strField, StringComparison.OrdinalIgnoreCase))
+                If v Is Nothing Then
+                    Element.Add(New XElement("Value", New XAttribute("field", strField), value))
+                Else
+                    v.Value = value & ""
+                End If
+            End Set
+        End Property
+
+        Public ReadOnly Property IsPrivate As Boolean
+            Get
+                Return CStr(Element.@private) = "true"
+            End Get
+        End Property
+
+        ' The user whose record manages this contact.
+        Public ReadOnly Property RecordManagerID As Guid
+            Get
+                Return If(Element.@owner Is Nothing, Guid.Empty, New Guid(CStr(Element.@owner)))
             End Get
         End Property
 
@@ -173,6 +213,21 @@ End Namespace
 
 Namespace Act.Framework.Activities
 
+    Public Class ActivityManager
+
+        Private ReadOnly Framework As ActFramework
+
+        Friend Sub New(ByVal framework As ActFramework)
+            Me.Framework = framework
+        End Sub
+
+        ' Every activity: meetings, calls and to-dos.
+        Public Function GetActivities(ByVal sortCriteria As Object) As List(Of Activity)
+            Return Framework.Document.Root.Element("Activities").Elements("Activity").Select(Function(a) New Activity(a)).ToList()
+        End Function
+
+    End Class
+
     Public Class Activity
 
         Friend ReadOnly Element As XElement
@@ -180,6 +235,31 @@ Namespace Act.Framework.Activities
         Friend Sub New(ByVal element As XElement)
             Me.Element = element
         End Sub
+
+        ' "Meeting", "Call" or "ToDo".
+        Public ReadOnly Property ActivityType As String
+            Get
+                Return Element.@type
+            End Get
+        End Property
+
+        Public ReadOnly Property ContactID As Guid
+            Get
+                Return New Guid(CStr(Element.@contact))
+            End Get
+        End Property
+
+        Public ReadOnly Property IsPrivate As Boolean
+            Get
+                Return CStr(Element.@private) = "true"
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordManagerID As Guid
+            Get
+                Return If(Element.@owner Is Nothing, Guid.Empty, New Guid(CStr(Element.@owner)))
+            End Get
+        End Property
 
         Public ReadOnly Property ActivityId As Guid
             Get
@@ -207,7 +287,7 @@ Namespace Act.Framework.Groups
 
         ' Every group, sorted by the first criterion when it is the hierarchy level.
         Public Function GetGroups(ByVal criteria() As Act.Shared.Collections.SortCriteria) As GroupList
-            Dim groups As List(Of Group) = Framework.Document.Root.Element("Groups").Elements("Group").Select(Function(g) New Group(g)).ToList()
+            Dim groups As List(Of Group) = Framework.Document.Root.Element("Groups").Elements("Group").Select(Function(g) New Group(Framework, g)).ToList()
             If criteria IsNot Nothing AndAlso criteria.Length > 0 AndAlso criteria(0).Descriptor IsNot Nothing AndAlso criteria(0).Descriptor.Name = "TBL_GROUP.HIERLEVEL" Then
                 groups = If(criteria(0).Direction = ComponentModel.ListSortDirection.Ascending,
                             groups.OrderBy(Function(g) g.HierarchyLevel), groups.OrderByDescending(Function(g) g.HierarchyLevel)).ToList()
@@ -229,9 +309,11 @@ Namespace Act.Framework.Groups
 
     Public Class Group
 
+        Private ReadOnly Framework As ActFramework
         Friend ReadOnly Element As XElement
 
-        Friend Sub New(ByVal element As XElement)
+        Friend Sub New(ByVal framework As ActFramework, ByVal element As XElement)
+            Me.Framework = framework
             Me.Element = element
         End Sub
 
@@ -246,6 +328,11 @@ Namespace Act.Framework.Groups
                 Return Element.@name
             End Get
         End Property
+
+        ' The group's own members.
+        Public Function GetContacts() As Contacts.ContactList
+            Return New Contacts.ContactList(Framework, Element.Elements("Member").Select(Function(m) CStr(m.@contact)))
+        End Function
 
         ' Guid.Empty for a group at the top.
         Public ReadOnly Property ParentID As Guid
