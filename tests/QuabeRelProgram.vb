@@ -50,13 +50,60 @@ Friend Module QuabeRelProgram
     End Function
 
     ' Browse's path: logs in to a fresh sample database as its administrator, given in the retry
-    ' dialog, and sets the program up for it.
+    ' dialog, and sets the program up for it with full synchronization.
     Function Log_In_To_Sample() As List(Of String)
         ACT_Admin_Username = ""
         ACT_Admin_Password = ""
-        Dim strDatabase As String = Sample_Database()
-        Return Dialogs_Shown(Sub() Assert.True(Main.Open_New_ACT_Database_Login_And_Set_All_Fields(strDatabase, False)), AddressOf Give_Admin_Login)
+        Pad = Sample_Database()
+        Return Dialogs_Shown(Sub() Assert.True(Main.Open_New_ACT_Database_Login_And_Set_All_Fields(Pad, True)), AddressOf Give_Admin_Login)
     End Function
+
+    ' The sample database the program is logged in to.
+    Friend Pad As String
+
+    ' A fresh start for a synchronization: logged in to a fresh sample database, the index tables
+    ' and the Outlook stand-in's folders empty.
+    Sub Fresh_Synchronization()
+        Log_In_To_Sample()
+        For Each strTable As String In {"SyncContacts_User1", "User1_Activities", "User1_Tasks"}
+            Act_On_Records("Delete * from " & strTable, "test")
+        Next
+        IO.File.Delete(Path.Combine(Folder, "local", "OutlookStandIn", "Outlook.xml"))
+    End Sub
+
+    ' Synchronize! on the screen that the Synchronize button opens.
+    Function Synchronize() As List(Of String)
+        Dim screen As New frmPreConvertScreen
+        Synchronize = Dialogs_Shown(Sub()
+                                        screen.Show()
+                                        screen.Button1.PerformClick()
+                                    End Sub)
+        screen.Close()
+    End Function
+
+    ' The items of an Outlook stand-in default folder (10 contacts, 9 calendar, 13 tasks), read
+    ' through its object model.
+    Function Outlook_Items(ByVal iFolder As Integer) As List(Of Object)
+        Dim items As New List(Of Object)
+        For Each item As Object In CreateObject("Outlook.Application").GetNamespace("MAPI").GetDefaultFolder(iFolder).Items
+            items.Add(item)
+        Next
+        Return items
+    End Function
+
+    ' The Outlook contact of an ACT! contact, by the ID that the synchronization stores with it.
+    Function Outlook_Contact(ByVal strACTID As String) As Object
+        Return Outlook_Items(10).Single(Function(item) item.BillingInformation = strACTID)
+    End Function
+
+    ' Changes a field of a contact in the sample database, as ACT! would, modified at dWhen.
+    Sub Change_ACT_Contact(ByVal strID As String, ByVal strField As String, ByVal strValue As String, ByVal dWhen As Date)
+        Dim doc As XDocument = XDocument.Load(Pad)
+        Dim contact As XElement = doc.Root.Element("Contacts").Elements("Contact").Single(Function(c) c.@id = strID)
+        contact.Elements("Value").Single(Function(v) v.@field = strField).Value = strValue
+        contact.SetAttributeValue("lastModified", dWhen)
+        doc.Save(Pad)
+    End Sub
 
     Sub Give_Admin_Login(ByVal f As Form)
         Dim login As frmValidateUser = f

@@ -140,10 +140,6 @@ Partial Module Outlook_Modules
         If Not bolBackgroundProcessing Then MsgBox(strPart & " is not available in this build yet.")
     End Sub
 
-    Public Sub Process_User_Contacts()
-        Not_Yet_Available("The synchronization")
-    End Sub
-
     Public Sub Process_Contact_From_Outlook_To_ACT(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal OutlookItem As Object, ByVal iUserIndex As Integer)
         Not_Yet_Available("Copying an Outlook contact to ACT!")
     End Sub

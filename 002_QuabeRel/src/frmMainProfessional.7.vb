@@ -390,6 +390,7 @@ ErrorHandler:
                 .bolAddCountryCode = Me.chkAddCountryCode.Checked
                 .strCountryCode = Me.txtCountryCode.Text
                 .bolRemoveAreaCodeLeadingZeroes = Me.chkRemoveLeadingZeroes.Checked
+                .strRemoveAreaCodeLeadingZeroesException = Split(Me.txtRemoveAreaCodeException.Text, ",")
                 .strSalesHeading = Me.txtSalesOpportunitiesHeader.Text
                 .strNotesHeading = Me.txtNotesHeading.Text
                 .strHistoryHeading = Me.txtHistoryHeading.Text

@@ -60,6 +60,12 @@ Namespace Act.Framework
             Document.Save(strFile)
         End Sub
 
+        ' The name of the user whose contact record has this ID, "" for none.
+        Friend Function User_Name(ByVal strContactID As String) As String
+            Dim user As XElement = Document.Root.Element("Users").Elements("User").FirstOrDefault(Function(u) String.Equals(u.@contact, strContactID, StringComparison.OrdinalIgnoreCase))
+            Return If(user Is Nothing, "", CStr(user.@name))
+        End Function
+
     End Class
 
 End Namespace
@@ -161,6 +167,25 @@ Namespace Act.Framework.Contacts
             End Get
         End Property
 
+        ' The groups the contact is a member of.
+        Public Function GetGroups() As List(Of Groups.Group)
+            Dim strID As String = Element.@id
+            Return Framework.Document.Root.Element("Groups").Elements("Group").Where(Function(g) g.Elements("Member").Any(Function(m) String.Equals(m.@contact, strID, StringComparison.OrdinalIgnoreCase))) _
+                .Select(Function(g) New Groups.Group(Framework, g)).ToList()
+        End Function
+
+        Public Function GetNotes() As List(Of Notes.Note)
+            Dim strID As String = Element.@id
+            Return Framework.Document.Root.Element("Notes").Elements("Note").Where(Function(n) String.Equals(n.@contact, strID, StringComparison.OrdinalIgnoreCase)) _
+                .Select(Function(n) New Notes.Note(Framework, n)).ToList()
+        End Function
+
+        Public Function GetHistories() As List(Of Histories.History)
+            Dim strID As String = Element.@id
+            Return Framework.Document.Root.Element("Histories").Elements("History").Where(Function(h) String.Equals(h.@contact, strID, StringComparison.OrdinalIgnoreCase)) _
+                .Select(Function(h) New Histories.History(Framework, h)).ToList()
+        End Function
+
         ' The user whose record manages this contact.
         Public ReadOnly Property RecordManagerID As Guid
             Get
@@ -206,6 +231,87 @@ Namespace Act.Framework.Contacts
         Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
             Return Items.GetEnumerator()
         End Function
+
+    End Class
+
+End Namespace
+
+Namespace Act.Framework.Notes
+
+    Public Class Note
+
+        Private ReadOnly Framework As ActFramework
+        Friend ReadOnly Element As XElement
+
+        Friend Sub New(ByVal framework As ActFramework, ByVal element As XElement)
+            Me.Framework = framework
+            Me.Element = element
+        End Sub
+
+        Public ReadOnly Property NoteText As String
+            Get
+                Return Element.Value
+            End Get
+        End Property
+
+        Public ReadOnly Property DisplayDate As Date
+            Get
+                Return Xml.XmlConvert.ToDateTime(Element.@date, Xml.XmlDateTimeSerializationMode.Local)
+            End Get
+        End Property
+
+        Public ReadOnly Property OwnerName As String
+            Get
+                Return Framework.User_Name(Element.@owner)
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
+
+Namespace Act.Framework.Histories
+
+    Public Class History
+
+        Private ReadOnly Framework As ActFramework
+        Friend ReadOnly Element As XElement
+
+        Friend Sub New(ByVal framework As ActFramework, ByVal element As XElement)
+            Me.Framework = framework
+            Me.Element = element
+        End Sub
+
+        Public ReadOnly Property Regarding As String
+            Get
+                Return Element.@regarding
+            End Get
+        End Property
+
+        Public ReadOnly Property Details As String
+            Get
+                Return Element.Value
+            End Get
+        End Property
+
+        Public ReadOnly Property StartTime As Date
+            Get
+                Return Xml.XmlConvert.ToDateTime(Element.@date, Xml.XmlDateTimeSerializationMode.Local)
+            End Get
+        End Property
+
+        ' The kind of history (call completed, meeting held, ...), by the program's numbers.
+        Public ReadOnly Property HistoryType As Integer
+            Get
+                Return CInt(Element.@type)
+            End Get
+        End Property
+
+        Public ReadOnly Property OwnerName As String
+            Get
+                Return Framework.User_Name(Element.@owner)
+            End Get
+        End Property
 
     End Class
 

@@ -1,0 +1,356 @@
+Option Strict Off
+Option Explicit On
+
+Partial Module Outlook_Modules
+
+#Region "Synchronization"
+
+    ''' <summary>
+    ''' Synchronizes every user loaded into User_Database_Settings: logs in to ACT!, loads the field
+    ''' map and the FileAs structure, starts Outlook when it isn't running and converts the ACT!
+    ''' contacts that the user's filter selects. Stop (bolCancelConversion) ends the run between
+    ''' items; a run that was not stopped moves the user's updater dates to its start.
+    ''' </summary>
+    Public Sub Process_User_Contacts()
+
+        Dim iUserIndex As Integer
+        Dim dRunStart As Date = Now
+
+        For iUserIndex = 0 To Total_User_Database_Settings - 1
+            If bolCancelConversion Then Exit For
+            If Set_Up_User_Synchronization(iUserIndex) Then
+                If User_Database_Settings(iUserIndex).bolSyncContacts And User_Database_Settings(iUserIndex).iFilteringType <> ContactFilterType.DonotConvert Then
+                    Synchronize_Contacts(iUserIndex)
+                End If
+                Report_Statistics(iUserIndex)
+                If Not bolCancelConversion Then
+                    Update_Conversion_Date_For_User(User_Database_Settings(iUserIndex).strACTUniqueID, dRunStart, Updater_DB_Contacts.Update_Contacts_And_Activities_Date)
+                End If
+            End If
+        Next
+        If bolCancelConversion Then PCRM_Status_Handling_Module("Synchronization stopped.", True, 0)
+
+    End Sub
+
+    ' Logs in to ACT! as the user's login, starts Outlook when it isn't running, and loads the
+    ' field map and the FileAs structure. False when the run can't go on for this user.
+    Private Function Set_Up_User_Synchronization(ByVal iUserIndex As Integer) As Boolean
+
+        Dim Login As Login_Record
+
+        With User_Database_Settings(iUserIndex)
+            PCRM_Status_Handling_Module("Synchronizing " & .strACTUsername, False, 0)
+            Login = ACT_Login_With_Username_And_Password(.strACTUsernameLogin, .strACTUserPassword, frmMainInterface.txtDatabase.Text)
+            If Not Login.bolLoginSuccess Then
+                PCRM_Status_Handling_Module("Failed to log in to the ACT! database " & frmMainInterface.txtDatabase.Text & " for " & .strACTUsername & ".", True, 0)
+                Return False
+            End If
+            If gOutlookNamespace Is Nothing Then
+                If Not Start_Outlook("", "") Then Return False
+            End If
+            Setup_Global_Array_Of_Fields_To_Convert()
+            If .iUserFileAsCustomSetting = 0 Then Construct_FileAs_Structure(iUserIndex)
+        End With
+        Current_Database_Settings.bolIgnoreUpdateDates = frmMainInterface.chkIgnoreUpdateDates.Checked
+        Return True
+
+    End Function
+
+    ' The contacts pass, ACT! to Outlook, over the index table and the Outlook contacts folder.
+    Private Sub Synchronize_Contacts(ByVal iUserIndex As Integer)
+
+        Dim ACTContact As Act.Framework.Contacts.Contact
+
+        If Not Open_Contact_Index(iUserIndex) Then Exit Sub
+        If Not Mount_Outlook_Contact_Folder(iUserIndex) Then
+            PCRM_Status_Handling_Module("The Outlook contacts folder of " & User_Database_Settings(iUserIndex).strACTUsername & " could not be opened.", True, 0)
+            Close_Contact_Index()
+            Exit Sub
+        End If
+        With User_Database_Settings(iUserIndex)
+            .Statistics.dContactConversionBegin = Now
+            If .iFilteringType = ContactFilterType.ConvertCalendarOnly Or .iFilteringType = ContactFilterType.ConvertOnlyCalendarAndTodos Then
+                Create_Calendar_Conversion_Array(.strACTUniqueID, .bolIncludePrivateActivities, .bolIncludePrivateContacts, .bolMatchManagerField)
+            End If
+            For Each ACTContact In Select_ACT_Contacts(.iFilteringType, .strGroupID, .bolIncludeSubgroups, .strLookupACTFieldID, .iLookupComparer, .strLookupFieldValue, .strLookupACTFieldType, .bolIncludePrivateContacts, .strFilenameAsContactInput)
+                System.Windows.Forms.Application.DoEvents()
+                If bolCancelConversion Then Exit For
+                .Statistics.iACTContactsNumberChecked += 1
+                PCRM_Status_Handling_Module("Contact: " & ACTContact.FullName, False, 1)
+                Synchronize_ACT_Contact(ACTContact, iUserIndex)
+            Next
+            .Statistics.dContactConversionEnd = Now
+        End With
+        Close_Contact_Index()
+
+    End Sub
+
+    ' One ACT! contact: a new one becomes an Outlook contact, a changed one (or any, with Force
+    ' Overwrite) is written again; the index row keeps both sides' modification times.
+    Private Sub Synchronize_ACT_Contact(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal iUserIndex As Integer)
+
+        Dim strID As String = ACTContact.ID.ToString
+        Dim OutlookRecord As Outlook_ID_Record
+        Dim OutlookItem As Object = Nothing
+
+        On Error GoTo Error_Handler
+        With User_Database_Settings(iUserIndex)
+            OutlookRecord = Get_Outlook_Record(strID, .iContactSyncCounter)
+            If bolCancelConversion Then Exit Sub
+            If OutlookRecord.EntryID <> "" Then
+                On Error Resume Next
+                OutlookItem = gOutlookNamespace.GetItemFromID(OutlookRecord.EntryID)
+                Err.Clear()
+                On Error GoTo Error_Handler
+            End If
+            If OutlookItem Is Nothing Then
+                OutlookItem = oContacts.Items.Add(olContactItem)
+                Write_ACT_Contact_To_Outlook(ACTContact, OutlookItem, iUserIndex)
+                OutlookItem.Save()
+                .Statistics.iOutlookContactsAdded += 1
+            ElseIf .bolContactsUpdaterEnabled And Not Current_Database_Settings.bolIgnoreUpdateDates AndAlso ACTContact.LastModified <= CDate(.dContacts_Updater_Date) Then
+                ' The updater passes over contacts not modified since its date.
+                Exit Sub
+            ElseIf Changed_Since(ACTContact.LastModified, OutlookRecord.ACT_Update_Date) Or Current_Database_Settings.bolIgnoreUpdateDates Then
+                If Current_Database_Settings.bolClearRecordBeforeUpdate Then Clear_Outlook_Fields(OutlookItem)
+                Write_ACT_Contact_To_Outlook(ACTContact, OutlookItem, iUserIndex)
+                OutlookItem.Save()
+                .Statistics.iOutlookContactsUpdated += 1
+            Else
+                Exit Sub
+            End If
+            Update_Contacts_Sync_Data(ACTContact.LastModified, OutlookItem.EntryID, OutlookItem.LastModificationTime, strID, OutlookItem.FileAs, .iContactSyncCounter, True)
+        End With
+        Exit Sub
+
+Error_Handler:
+        PCRM_Status_Handling_Module("Error on synchronizing contact " & ACTContact.FullName & ". Error: " & Err.Description, True, 0)
+
+    End Sub
+
+    ' A modification time later than the one stored, to the second the index keeps.
+    Friend Function Changed_Since(ByVal dModified As Date, ByVal dStored As Date) As Boolean
+        Return (dModified - dStored).TotalSeconds >= 1
+    End Function
+
+    ''' <summary>
+    ''' Writes an ACT! contact into an Outlook contact item through the field map, with the FileAs,
+    ''' phone numbers formatted by the database's phone settings, address lines merged when chosen,
+    ''' groups or ID/Status as categories when chosen, notes and histories in the body when chosen,
+    ''' and the ACT! ID in BillingInformation. An evaluation copy writes no phone numbers or e-mail
+    ''' addresses.
+    ''' </summary>
+    Public Sub Write_ACT_Contact_To_Outlook(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal OutlookItem As Object, ByVal iUserIndex As Integer)
+
+        Dim iField As Integer
+        Dim strValue As String
+        Dim UserProperty As Object
+
+        For iField = 0 To iNumber_Outlook_Fields - 1
+            With Outlook_Fields_To_Convert(iField)
+                If bolTemporary_License And (Is_Phone_Field(.Outlook_Field_Name) Or .Outlook_Field_Name Like "Email#Address") Then Continue For
+                strValue = ACTContact.Fields(.ACT_Field_ID)
+                If Current_Database_Settings.bolMergeAddressLines And (.ACT_Field_ID = "TBL_CONTACT.BUSINESS_LINE1" Or .ACT_Field_ID = "TBL_CONTACT.HOME_LINE1") Then
+                    strValue = Merge_Address_Lines(ACTContact, Replace(.ACT_Field_ID, "_LINE1", "_LINE"))
+                End If
+                If .ACT_Field_ID Like "TBL_CONTACT.*PHONE" Then
+                    strValue = Format_Phone_Number(strValue, ACTContact.Fields(If(.ACT_Field_ID Like "*HOME*", "TBL_CONTACT.HOME_COUNTRYNAME", "TBL_CONTACT.BUSINESS_COUNTRYNAME")))
+                End If
+                If .User_Defined Then
+                    UserProperty = OutlookItem.UserProperties.Find(.Outlook_Field_Name)
+                    If UserProperty Is Nothing Then UserProperty = OutlookItem.UserProperties.Add(.Outlook_Field_Name, olText)
+                    UserProperty.Value = strValue
+                Else
+                    Set_Outlook_Field(.Outlook_Field_Name, strValue, OutlookItem)
+                End If
+            End With
+        Next
+
+        OutlookItem.FileAs = Construct_FileAs(ACTContact, iUserIndex)
+        Select Case Current_Database_Settings.iConvertGroupsToCategories
+            Case 1
+                OutlookItem.Categories = String.Join(", ", ACTContact.GetGroups().Select(Function(g) g.Name).ToArray())
+            Case 2
+                OutlookItem.Categories = ACTContact.Fields("TBL_CONTACT.CATEGORY")
+        End Select
+        If User_Database_Settings(iUserIndex).bolConvertNotesHistoryToBodyTextEnabled Then
+            OutlookItem.Body = strNoteMarker & Notes_And_Histories_As_Body(ACTContact, iUserIndex)
+        End If
+        OutlookItem.BillingInformation = ACTContact.ID.ToString
+
+    End Sub
+
+    Private Function Is_Phone_Field(ByVal strOutlookField As String) As Boolean
+        Return strOutlookField Like "*TelephoneNumber" Or strOutlookField Like "*FaxNumber" Or strOutlookField = "PagerNumber" Or strOutlookField = "ISDNNumber" Or strOutlookField = "TelexNumber"
+    End Function
+
+    ' Address lines 1, 2 and 3 of the business or home address, one a line.
+    Private Function Merge_Address_Lines(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal strLinePrefix As String) As String
+        Dim Lines As New List(Of String)
+        For iLine As Integer = 1 To 3
+            If Trim(ACTContact.Fields(strLinePrefix & iLine)).Length > 0 Then Lines.Add(Trim(ACTContact.Fields(strLinePrefix & iLine)))
+        Next
+        Return String.Join(vbCrLf, Lines.ToArray())
+    End Function
+
+    ''' <summary>
+    ''' An ACT! phone number as it goes to Outlook: ten digits as (AAA) NNN-NNNN, the default area
+    ''' code before a seven-digit number when chosen, leading zeroes of the area code removed when
+    ''' chosen (unless the contact's country is one of the exceptions), the country code in front
+    ''' when chosen, and the extension (after an "x") added after the extension text when chosen.
+    ''' </summary>
+    Public Function Format_Phone_Number(ByVal strPhone As String, ByVal strCountry As String) As String
+
+        Dim Phone As Phone_Number_Structure
+        Dim iExtension As Integer
+
+        If Trim(strPhone).Length = 0 Then Return ""
+        iExtension = InStr(1, strPhone, "x", CompareMethod.Text)
+        If iExtension > 0 Then
+            Phone.strExtension = Trim(Mid(strPhone, iExtension + 1))
+            strPhone = Left(strPhone, iExtension - 1)
+        End If
+        Phone.strPhoneNumber_Unformatted = New String(strPhone.Where(Function(c) Char.IsDigit(c)).ToArray())
+        With Current_Database_Settings
+            If .bolAreaCodeDefaultEnabled And Phone.strPhoneNumber_Unformatted.Length = 7 Then
+                Phone.strPhoneNumber_Unformatted = .strAreaCodeToUse & Phone.strPhoneNumber_Unformatted
+            End If
+            If .bolRemoveAreaCodeLeadingZeroes AndAlso Not Is_Listed(strCountry, .strRemoveAreaCodeLeadingZeroesException) Then
+                Phone.strPhoneNumber_Unformatted = Phone.strPhoneNumber_Unformatted.TrimStart("0"c)
+            End If
+            If Phone.strPhoneNumber_Unformatted.Length = 10 Then
+                Phone.strPhoneNumber_Formatted = "(" & Left(Phone.strPhoneNumber_Unformatted, 3) & ") " & Mid(Phone.strPhoneNumber_Unformatted, 4, 3) & "-" & Mid(Phone.strPhoneNumber_Unformatted, 7)
+            Else
+                Phone.strPhoneNumber_Formatted = Phone.strPhoneNumber_Unformatted
+            End If
+            If .bolAddCountryCode And .strCountryCode <> "" Then
+                Phone.strCountryCode = "+" & .strCountryCode.TrimStart("+"c)
+                Phone.strPhoneNumber_Formatted = Phone.strCountryCode & " " & Phone.strPhoneNumber_Formatted
+            End If
+            If .bolMergePhoneNumbers And Phone.strExtension <> "" Then
+                Phone.strPhoneNumber_Formatted = Phone.strPhoneNumber_Formatted & .strExtensionPhone & Phone.strExtension
+            End If
+        End With
+        Return Phone.strPhoneNumber_Formatted
+
+    End Function
+
+    Private Function Is_Listed(ByVal strValue As String, ByVal List() As String) As Boolean
+        Return Trim(strValue).Length > 0 AndAlso List IsNot Nothing AndAlso List.Any(Function(s) String.Equals(Trim(s), Trim(strValue), StringComparison.OrdinalIgnoreCase))
+    End Function
+
+    ''' <summary>
+    ''' The FileAs of an ACT! contact by the user's choice: 0 the user's own build string (parsed by
+    ''' Construct_FileAs_Structure; each &lt;...[Field]...&gt; part is kept only when its field has
+    ''' a value), or Company; (Company) Last, First; First Last; Last, First; Last, First
+    ''' (Company); Last, First - Company; Last, First Company; and the Force_Last ones, which take
+    ''' the last word of the full name as the last name.
+    ''' </summary>
+    Public Function Construct_FileAs(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal iUserIndex As Integer) As String
+
+        Dim strFirst As String = Trim(ACTContact.Fields("TBL_CONTACT.FIRSTNAME"))
+        Dim strLast As String = Trim(ACTContact.Fields("TBL_CONTACT.LASTNAME"))
+        Dim strCompany As String = Trim(ACTContact.Fields("TBL_CONTACT.COMPANYNAME"))
+        Dim strName As String
+        Dim strFileAs As String = ""
+        Dim iLastSpace As Integer
+        Dim strPart As String
+
+        strName = Join_Parts(", ", strLast, strFirst)
+        Select Case User_Database_Settings(iUserIndex).iUserFileAsCustomSetting
+            Case 0
+                For iItem As Integer = 0 To Total_Build_Items - 1
+                    With FileAsBuildStructure(iItem)
+                        strPart = Build_Field_Value(ACTContact, .strACTVariable)
+                        If strPart <> "" Then
+                            strPart = Replace(.strACTFullVariableString, .strACTVariableString, strPart)
+                            strFileAs &= Mid(strPart, 2, Len(strPart) - 2)
+                        End If
+                    End With
+                Next
+                Return Trim(strFileAs)
+            Case 1
+                Return If(strCompany <> "", strCompany, strName)
+            Case 2
+                Return Trim(If(strCompany <> "", "(" & strCompany & ") ", "") & strName)
+            Case 3
+                Return Join_Parts(" ", strFirst, strLast)
+            Case 4
+                Return strName
+            Case 5
+                Return Trim(strName & If(strCompany <> "", " (" & strCompany & ")", ""))
+            Case 6
+                Return Join_Parts(" - ", strName, strCompany)
+            Case 7
+                Return Join_Parts(" ", strName, strCompany)
+            Case Else
+                strName = Trim(ACTContact.FullName & "")
+                iLastSpace = InStrRev(strName, " ")
+                If iLastSpace > 0 Then strName = Mid(strName, iLastSpace + 1) & ", " & Left(strName, iLastSpace - 1)
+                Select Case User_Database_Settings(iUserIndex).iUserFileAsCustomSetting
+                    Case 8
+                        Return Trim(strName & If(strCompany <> "", " (" & strCompany & ")", ""))
+                    Case 9
+                        Return Join_Parts(" - ", strName, strCompany)
+                    Case Else
+                        Return Join_Parts("  ", strName, strCompany)
+                End Select
+        End Select
+
+    End Function
+
+    ' A build string's field: an ACT! field by its name (with or without TBL_CONTACT.) or by the
+    ' name the field list shows.
+    Private Function Build_Field_Value(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal strField As String) As String
+        Dim F As Act.Framework.Contacts.ContactFieldDescriptor
+        For Each F In ACTFM.Contacts.GetContactFieldDescriptors()
+            If String.Equals(F.Name, strField, StringComparison.OrdinalIgnoreCase) Or String.Equals(F.Name, "TBL_CONTACT." & strField, StringComparison.OrdinalIgnoreCase) Or String.Equals(F.DisplayName, strField, StringComparison.OrdinalIgnoreCase) Then
+                Return Trim(ACTContact.Fields(F.Name))
+            End If
+        Next
+        Return ""
+    End Function
+
+    Private Function Join_Parts(ByVal strSeparator As String, ByVal ParamArray Parts() As String) As String
+        Return String.Join(strSeparator, Parts.Where(Function(s) s <> "").ToArray())
+    End Function
+
+    ''' <summary>
+    ''' The contact's notes and histories as body text: each under its header, newest first, with
+    ''' the date, the owner when chosen and the text; histories of the enabled kinds only, both
+    ''' from the filter date on when the date filter is on, and cut to the maximum body size.
+    ''' </summary>
+    Public Function Notes_And_Histories_As_Body(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal iUserIndex As Integer) As String
+
+        Dim Body As New System.Text.StringBuilder
+        Dim Setting As User_Specific_Database_Structure = User_Database_Settings(iUserIndex)
+
+        Dim Notes = ACTContact.GetNotes().Where(Function(n) Not Setting.bolNotesHistoryFilter OrElse n.DisplayDate >= Setting.dNotesHistoryFilterDate).OrderByDescending(Function(n) n.DisplayDate).ToList()
+        Dim Histories = ACTContact.GetHistories().Where(Function(h) (Not Setting.bolNotesHistoryFilter OrElse h.StartTime >= Setting.dNotesHistoryFilterDate) AndAlso History_Enabled_Array(h.HistoryType)).OrderByDescending(Function(h) h.StartTime).ToList()
+        If Notes.Count > 0 Then
+            Body.AppendLine(If(Current_Database_Settings.strNotesHeading <> "", Current_Database_Settings.strNotesHeading, "Notes"))
+            For Each ACTNote In Notes
+                Body.AppendLine(ACTNote.DisplayDate.ToString() & If(Setting.bolBodyTextAddOwnerToSubjectLine, " " & ACTNote.OwnerName, "") & ": " & ACTNote.NoteText)
+            Next
+        End If
+        If Histories.Count > 0 Then
+            Body.AppendLine(If(Current_Database_Settings.strHistoryHeading <> "", Current_Database_Settings.strHistoryHeading, "History"))
+            For Each ACTHistory In Histories
+                Body.AppendLine(ACTHistory.StartTime.ToString() & If(Setting.bolBodyTextAddOwnerToSubjectLine, " " & ACTHistory.OwnerName, "") & ": " & ACTHistory.Regarding & " - " & ACTHistory.Details)
+            Next
+        End If
+        If Setting.iBodyTextMaxHistoryItems > 0 And Body.Length > Setting.iBodyTextMaxHistoryItems Then Body.Length = Setting.iBodyTextMaxHistoryItems
+        Return Body.ToString()
+
+    End Function
+
+    ' The run's counts, on the status form and in the log.
+    Private Sub Report_Statistics(ByVal iUserIndex As Integer)
+        With User_Database_Settings(iUserIndex).Statistics
+            PCRM_Status_Handling_Module(User_Database_Settings(iUserIndex).strACTUsername & ": " & .iACTContactsNumberChecked & " ACT! contacts checked, " & .iOutlookContactsAdded & " added to Outlook, " & .iOutlookContactsUpdated & " updated in Outlook.", True, 0)
+        End With
+    End Sub
+
+#End Region
+
+End Module
