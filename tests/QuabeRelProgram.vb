@@ -71,14 +71,36 @@ Friend Module QuabeRelProgram
         IO.File.Delete(Path.Combine(Folder, "local", "OutlookStandIn", "Outlook.xml"))
     End Sub
 
-    ' Synchronize! on the screen that the Synchronize button opens.
-    Function Synchronize() As List(Of String)
+    ' Synchronize! on the screen that the Synchronize button opens; the deletion preview, when
+    ' it shows, is handed to preview (else closed).
+    Function Synchronize(Optional ByVal preview As Action(Of frmPreviewSyncItems) = Nothing) As List(Of String)
         Dim screen As New frmPreConvertScreen
         Synchronize = Dialogs_Shown(Sub()
                                         screen.Show()
                                         screen.Button1.PerformClick()
+                                    End Sub,
+                                    Sub(f As Form)
+                                        If TypeOf f Is frmPreviewSyncItems AndAlso preview IsNot Nothing Then preview(f) Else f.Close()
                                     End Sub)
         screen.Close()
+    End Function
+
+    ' Stores a setting of the user's row, as the main form's controls do.
+    Sub Set_User_Setting(ByVal strColumn As String, ByVal Value As Object)
+        Dim rstUser As New ADODB.Recordset
+        Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "test", rstUser)
+        rstUser.Fields(strColumn).Value = Value
+        rstUser.Update()
+        Close_Records(rstUser)
+    End Sub
+
+    ' The contacts of the sample database by ID, as ACT! holds them now.
+    Function ACT_Contacts() As Dictionary(Of String, XElement)
+        Return XDocument.Load(Pad).Root.Element("Contacts").Elements("Contact").ToDictionary(Function(c) CStr(c.@id), Function(c) c)
+    End Function
+
+    Function ACT_Field(ByVal Contact As XElement, ByVal strField As String) As String
+        Return Contact.Elements("Value").Where(Function(v) v.@field = strField).Select(Function(v) v.Value).FirstOrDefault()
     End Function
 
     ' The items of an Outlook stand-in default folder (10 contacts, 9 calendar, 13 tasks), read

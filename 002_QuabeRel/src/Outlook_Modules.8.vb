@@ -19,9 +19,12 @@ Partial Module Outlook_Modules
         For iUserIndex = 0 To Total_User_Database_Settings - 1
             If bolCancelConversion Then Exit For
             If Set_Up_User_Synchronization(iUserIndex) Then
+                Total_Records_To_Be_Deleted = 0
                 If User_Database_Settings(iUserIndex).bolSyncContacts And User_Database_Settings(iUserIndex).iFilteringType <> ContactFilterType.DonotConvert Then
                     Synchronize_Contacts(iUserIndex)
                 End If
+                If Not bolCancelConversion Then Preview_Records_To_Be_Deleted(iUserIndex)
+                Close_Contact_Index()
                 Report_Statistics(iUserIndex)
                 If Not bolCancelConversion Then
                     Update_Conversion_Date_For_User(User_Database_Settings(iUserIndex).strACTUniqueID, dRunStart, Updater_DB_Contacts.Update_Contacts_And_Activities_Date)
@@ -56,7 +59,8 @@ Partial Module Outlook_Modules
 
     End Function
 
-    ' The contacts pass, ACT! to Outlook, over the index table and the Outlook contacts folder.
+    ' The contacts passes over the index table and the Outlook contacts folder: ACT! to Outlook,
+    ' then new Outlook contacts to ACT!, then the contacts to delete on either side.
     Private Sub Synchronize_Contacts(ByVal iUserIndex As Integer)
 
         Dim ACTContact As Act.Framework.Contacts.Contact
@@ -79,19 +83,26 @@ Partial Module Outlook_Modules
                 PCRM_Status_Handling_Module("Contact: " & ACTContact.FullName, False, 1)
                 Synchronize_ACT_Contact(ACTContact, iUserIndex)
             Next
+            If Not bolCancelConversion And .bolSyncContactsAddNewOutlookToACT Then Add_New_Outlook_Contacts_To_ACT(iUserIndex)
+            If Not bolCancelConversion Then Find_Contacts_To_Be_Deleted(iUserIndex)
             .Statistics.dContactConversionEnd = Now
         End With
-        Close_Contact_Index()
 
     End Sub
 
-    ' One ACT! contact: a new one becomes an Outlook contact, a changed one (or any, with Force
-    ' Overwrite) is written again; the index row keeps both sides' modification times.
+    ''' <summary>
+    ''' One ACT! contact. A new one becomes an Outlook contact. For a paired one, an ACT! change (or
+    ''' any, with Force Overwrite; none before the updater's date) is written to Outlook and an
+    ''' Outlook change to ACT! when chosen; when both changed, the dominant database wins. One whose
+    ''' Outlook contact is gone is offered for deletion in ACT! when chosen, else made again. The
+    ''' index row keeps both sides' modification times.
+    ''' </summary>
     Private Sub Synchronize_ACT_Contact(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal iUserIndex As Integer)
 
         Dim strID As String = ACTContact.ID.ToString
         Dim OutlookRecord As Outlook_ID_Record
         Dim OutlookItem As Object = Nothing
+        Dim bolACTChanged, bolOutlookChanged As Boolean
 
         On Error GoTo Error_Handler
         With User_Database_Settings(iUserIndex)
@@ -102,22 +113,35 @@ Partial Module Outlook_Modules
                 OutlookItem = gOutlookNamespace.GetItemFromID(OutlookRecord.EntryID)
                 Err.Clear()
                 On Error GoTo Error_Handler
+                If OutlookItem Is Nothing And .bolSyncContactsRemoveACTWhenRemovedInOutlook Then
+                    Add_Record_To_Be_Deleted(strID, ItemsToAddOrDelete.ACTContact_Delete, ACTContact.FullName, "", OutlookRecord.EntryID)
+                    Exit Sub
+                End If
             End If
             If OutlookItem Is Nothing Then
                 OutlookItem = oContacts.Items.Add(olContactItem)
                 Write_ACT_Contact_To_Outlook(ACTContact, OutlookItem, iUserIndex)
                 OutlookItem.Save()
                 .Statistics.iOutlookContactsAdded += 1
-            ElseIf .bolContactsUpdaterEnabled And Not Current_Database_Settings.bolIgnoreUpdateDates AndAlso ACTContact.LastModified <= CDate(.dContacts_Updater_Date) Then
-                ' The updater passes over contacts not modified since its date.
-                Exit Sub
-            ElseIf Changed_Since(ACTContact.LastModified, OutlookRecord.ACT_Update_Date) Or Current_Database_Settings.bolIgnoreUpdateDates Then
-                If Current_Database_Settings.bolClearRecordBeforeUpdate Then Clear_Outlook_Fields(OutlookItem)
-                Write_ACT_Contact_To_Outlook(ACTContact, OutlookItem, iUserIndex)
-                OutlookItem.Save()
-                .Statistics.iOutlookContactsUpdated += 1
             Else
-                Exit Sub
+                bolACTChanged = Current_Database_Settings.bolIgnoreUpdateDates OrElse (Changed_Since(ACTContact.LastModified, OutlookRecord.ACT_Update_Date) _
+                                AndAlso Not (.bolContactsUpdaterEnabled AndAlso ACTContact.LastModified <= CDate(.dContacts_Updater_Date)))
+                bolOutlookChanged = .bolSyncContactsUpdateACTFromOutlook And Not Current_Database_Settings.bolIgnoreUpdateDates _
+                                    AndAlso Changed_Since(OutlookItem.LastModificationTime, OutlookRecord.Outlook_Update_Date)
+                If bolACTChanged And bolOutlookChanged Then
+                    If .iSyncDominantDatabase = 1 Then bolACTChanged = False Else bolOutlookChanged = False
+                End If
+                If bolACTChanged Then
+                    If Current_Database_Settings.bolClearRecordBeforeUpdate Then Clear_Outlook_Fields(OutlookItem)
+                    Write_ACT_Contact_To_Outlook(ACTContact, OutlookItem, iUserIndex)
+                    OutlookItem.Save()
+                    .Statistics.iOutlookContactsUpdated += 1
+                ElseIf bolOutlookChanged Then
+                    Process_Contact_From_Outlook_To_ACT(ACTContact, OutlookItem, iUserIndex)
+                    .Statistics.iACTContactsUpdated += 1
+                Else
+                    Exit Sub
+                End If
             End If
             Update_Contacts_Sync_Data(ACTContact.LastModified, OutlookItem.EntryID, OutlookItem.LastModificationTime, strID, OutlookItem.FileAs, .iContactSyncCounter, True)
         End With
@@ -128,9 +152,180 @@ Error_Handler:
 
     End Sub
 
-    ' A modification time later than the one stored, to the second the index keeps.
+    ' The Outlook contacts that the index doesn't hold become ACT! contacts.
+    Private Sub Add_New_Outlook_Contacts_To_ACT(ByVal iUserIndex As Integer)
+
+        Dim OutlookItem As Object
+        Dim NewItems As New List(Of String)
+
+        For Each OutlookItem In oContacts.Items
+            If Not Does_Outlook_Contact_Exist(OutlookItem.EntryID, iUserIndex) Then NewItems.Add(OutlookItem.EntryID)
+        Next
+        For Each strEntryID As String In NewItems
+            System.Windows.Forms.Application.DoEvents()
+            If bolCancelConversion Then Exit For
+            Add_Outlook_Contact_To_ACT_Database(strEntryID, iUserIndex)
+            User_Database_Settings(iUserIndex).Statistics.iACTContactsAdded += 1
+        Next
+
+    End Sub
+
+    ''' <summary>
+    ''' Copies each mapped field of an Outlook contact into its ACT! contact (the reverse of
+    ''' Write_ACT_Contact_To_Outlook; an evaluation copy copies no phone numbers or e-mail
+    ''' addresses), takes the text written above the note marker in the body as a new ACT! note,
+    ''' and saves both.
+    ''' </summary>
+    Public Sub Process_Contact_From_Outlook_To_ACT(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal OutlookItem As Object, ByVal iUserIndex As Integer)
+
+        Dim iField As Integer
+        Dim Value As Object
+        Dim strLines() As String
+        Dim strBody As String
+        Dim iMarker As Integer
+
+        For iField = 0 To iNumber_Outlook_Fields - 1
+            With Outlook_Fields_To_Convert(iField)
+                If bolTemporary_License And (Is_Phone_Field(.Outlook_Field_Name) Or .Outlook_Field_Name Like "Email#Address") Then Continue For
+                If .User_Defined Then
+                    Value = Get_Outlook_User_Field(.Outlook_Field_Name, OutlookItem)
+                Else
+                    Value = CallByName(OutlookItem, .Outlook_Field_Name, CallType.Get)
+                End If
+                If TypeOf Value Is Date Then Value = If(CDate(Value) = Date.MinValue, "", CDate(Value).ToShortDateString())
+                If Current_Database_Settings.bolMergeAddressLines And (.ACT_Field_ID = "TBL_CONTACT.BUSINESS_LINE1" Or .ACT_Field_ID = "TBL_CONTACT.HOME_LINE1") Then
+                    strLines = Split(CStr(Value) & vbCrLf & vbCrLf, vbCrLf, 3)
+                    For iLine As Integer = 0 To 2
+                        ACTContact.Fields(Replace(.ACT_Field_ID, "_LINE1", "_LINE" & (iLine + 1))) = Trim(strLines(iLine).Replace(vbCrLf, " "))
+                    Next
+                Else
+                    ACTContact.Fields(.ACT_Field_ID) = CStr(Value)
+                End If
+            End With
+        Next
+        strBody = OutlookItem.Body & ""
+        iMarker = InStr(strBody, strNoteMarker)
+        If iMarker > 1 AndAlso Trim(Left(strBody, iMarker - 1)).Length > 0 Then
+            ACTContact.AddNote(Trim(Left(strBody, iMarker - 1)))
+            OutlookItem.Body = Mid(strBody, iMarker)
+            OutlookItem.Save()
+        End If
+        ACTContact.Update()
+
+    End Sub
+
+    ' Keeps a contact that came from Outlook in the group being synchronized.
+    Public Sub Add_ACT_Contact_To_Group(ByVal ACTContact As Act.Framework.Contacts.Contact, ByVal strGroupID As String)
+        For Each actGroup As Act.Framework.Groups.Group In ACTFM.Groups.GetGroups(Nothing)
+            If String.Equals(actGroup.ID.ToString, strGroupID, StringComparison.OrdinalIgnoreCase) Then actGroup.AddContact(ACTContact)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The index rows this run did not reach: a contact deleted in ACT! is offered for deletion in
+    ''' Outlook when chosen; one that left the group, file or lookup is when the filter's own
+    ''' removal option is on, and then only items that carry their ACT! ID when that option says so.
+    ''' </summary>
+    Private Sub Find_Contacts_To_Be_Deleted(ByVal iUserIndex As Integer)
+
+        Dim ACTContacts As New Dictionary(Of String, Act.Framework.Contacts.Contact)(StringComparer.OrdinalIgnoreCase)
+        Dim bolOutOfScope, bolOnlyTagged As Boolean
+        Dim strID, strEntryID As String
+        Dim OutlookItem As Object
+
+        For Each ACTContact As Act.Framework.Contacts.Contact In ACTFM.Contacts.GetContacts(Nothing)
+            ACTContacts(ACTContact.ID.ToString) = ACTContact
+        Next
+        With User_Database_Settings(iUserIndex)
+            Select Case .iFilteringType
+                Case ContactFilterType.ConvertGroupsOnly
+                    bolOutOfScope = .bolGroupMatchToOutlook
+                    bolOnlyTagged = .bolGroupRemoveOnlyA2OCreatedItems
+                Case ContactFilterType.ConvertFromFile
+                    bolOutOfScope = .bolFilenameMatchToOutlook
+                    bolOnlyTagged = .bolFilenameRemoveOnlyA2OCreatedItems
+                Case ContactFilterType.ConvertFromLookup
+                    bolOutOfScope = .bolLookupMatchToOutlook
+                    bolOnlyTagged = .bolLookupRemoveOnlyA2OCreatedItems
+            End Select
+            If rstContactSyncDB.BOF = False Then rstContactSyncDB.MoveFirst()
+            Do Until rstContactSyncDB.EOF
+                If rstContactSyncDB.Fields("SyncCounter").Value <> .iContactSyncCounter Then
+                    strID = rstContactSyncDB.Fields("ACT_Item_ID").Value
+                    strEntryID = Trim(rstContactSyncDB.Fields("Outlook_EntryID").Value & "")
+                    If Not ACTContacts.ContainsKey(strID) Then
+                        If .bolSyncContactsRemoveOutlookWhenRemovedInACT Then Add_Record_To_Be_Deleted(strID, ItemsToAddOrDelete.OutlookContact_Delete, rstContactSyncDB.Fields("Name").Value & "", "", strEntryID)
+                    ElseIf bolOutOfScope Then
+                        OutlookItem = Nothing
+                        On Error Resume Next
+                        OutlookItem = gOutlookNamespace.GetItemFromID(strEntryID)
+                        Err.Clear()
+                        On Error GoTo 0
+                        If OutlookItem IsNot Nothing AndAlso (Not bolOnlyTagged OrElse OutlookItem.BillingInformation = strID) Then
+                            Add_Record_To_Be_Deleted(strID, ItemsToAddOrDelete.OutlookContact_Delete, ACTContacts(strID).FullName, "", strEntryID)
+                        End If
+                    End If
+                End If
+                rstContactSyncDB.MoveNext()
+            Loop
+        End With
+
+    End Sub
+
+    Friend Sub Add_Record_To_Be_Deleted(ByVal strACTID As String, ByVal iType As ItemsToAddOrDelete, ByVal strName As String, ByVal strRegarding As String, ByVal strOutlookEntryID As String)
+        ReDim Preserve Records_To_Be_Deleted(Total_Records_To_Be_Deleted)
+        With Records_To_Be_Deleted(Total_Records_To_Be_Deleted)
+            .strACTID = strACTID
+            .iACTType = iType
+            .strContactName = strName
+            .ACTRegarding = strRegarding
+            .strOutlookEntryID = strOutlookEntryID
+        End With
+        Total_Records_To_Be_Deleted += 1
+    End Sub
+
+    ''' <summary>
+    ''' Lists the items to delete in frmPreviewSyncItems (type, action, name, reason) for the user
+    ''' to confirm; in background mode the options already chose them, so they are carried out
+    ''' without asking. When the user does not synchronize them, the index counters are set back
+    ''' so the same items are offered again next time.
+    ''' </summary>
+    Private Sub Preview_Records_To_Be_Deleted(ByVal iUserIndex As Integer)
+
+        Dim Preview As frmPreviewSyncItems
+        Dim bolInACT As Boolean
+
+        If Total_Records_To_Be_Deleted = 0 Then Exit Sub
+        Preview = New frmPreviewSyncItems
+        Preview.iUserIndex = iUserIndex
+        For iRecord As Integer = 0 To Total_Records_To_Be_Deleted - 1
+            With Records_To_Be_Deleted(iRecord)
+                bolInACT = .iACTType < ItemsToAddOrDelete.OutlookContact_Delete
+                With Preview.ListItemsToBeDeleted.Items.Add(Item_Type_Name(.iACTType))
+                    .SubItems.Add(If(bolInACT, "Delete in ACT!", "Delete in Outlook"))
+                    .SubItems.Add(Records_To_Be_Deleted(iRecord).strContactName & If(Records_To_Be_Deleted(iRecord).ACTRegarding <> "", " - " & Records_To_Be_Deleted(iRecord).ACTRegarding, ""))
+                    .SubItems.Add(If(bolInACT, "Removed from Outlook", "Removed from ACT! or from the synchronized contacts"))
+                    .Tag = iRecord
+                End With
+            End With
+        Next
+        If bolBackgroundProcessing Then
+            Preview.Carry_Out_Listed_Items()
+        Else
+            Preview.ShowDialog()
+        End If
+        If bolCancelConversion Then Set_Counters_The_Same_As_User()
+
+    End Sub
+
+    ' "Contact", "Meeting", "Calendar", "Task", ... from the action's name.
+    Private Function Item_Type_Name(ByVal iType As ItemsToAddOrDelete) As String
+        Return iType.ToString().Replace("ACT", "").Replace("Outlook", "").Replace("_Delete", "")
+    End Function
+
+    ' A modification time later than the one stored; the index keeps times to the microsecond.
     Friend Function Changed_Since(ByVal dModified As Date, ByVal dStored As Date) As Boolean
-        Return (dModified - dStored).TotalSeconds >= 1
+        Return (dModified - dStored).TotalMilliseconds >= 1
     End Function
 
     ''' <summary>
@@ -347,7 +542,8 @@ Error_Handler:
     ' The run's counts, on the status form and in the log.
     Private Sub Report_Statistics(ByVal iUserIndex As Integer)
         With User_Database_Settings(iUserIndex).Statistics
-            PCRM_Status_Handling_Module(User_Database_Settings(iUserIndex).strACTUsername & ": " & .iACTContactsNumberChecked & " ACT! contacts checked, " & .iOutlookContactsAdded & " added to Outlook, " & .iOutlookContactsUpdated & " updated in Outlook.", True, 0)
+            PCRM_Status_Handling_Module(User_Database_Settings(iUserIndex).strACTUsername & ": " & .iACTContactsNumberChecked & " ACT! contacts checked, " & .iOutlookContactsAdded & " added to Outlook, " & .iOutlookContactsUpdated & " updated in Outlook, " & .iOutlookContactsRemoved & " removed from Outlook, " & _
+                                        .iACTContactsAdded & " added to ACT!, " & .iACTContactsUpdated & " updated in ACT!, " & .iACTContactsRemoved & " removed from ACT!.", True, 0)
         End With
     End Sub
 

@@ -60,6 +60,11 @@ Namespace Act.Framework
             Document.Save(strFile)
         End Sub
 
+        ' The contact record ID of the user who logged on.
+        Friend Function User_Contact() As String
+            Return Document.Root.Element("Users").Elements("User").First(Function(u) u.@name = strUser).@contact
+        End Function
+
         ' The name of the user whose contact record has this ID, "" for none.
         Friend Function User_Name(ByVal strContactID As String) As String
             Dim user As XElement = Document.Root.Element("Users").Elements("User").FirstOrDefault(Function(u) String.Equals(u.@contact, strContactID, StringComparison.OrdinalIgnoreCase))
@@ -199,10 +204,27 @@ Namespace Act.Framework.Contacts
             End Get
         End Property
 
-        ' Writes the contact back to the database, stamped with the time of the change.
+        ' Writes the contact back to the database, stamped with the time of the change; the full
+        ' name follows the first, middle and last names, as ACT! composes it.
         Public Sub Update()
+            Dim strFullName As String = String.Join(" ", {"FIRSTNAME", "MIDDLENAME", "LASTNAME"}.Select(Function(f) Trim(Fields("TBL_CONTACT." & f))).Where(Function(v) v <> "").ToArray())
+            If strFullName <> "" Then Fields("TBL_CONTACT.FULLNAME") = strFullName
             Element.SetAttributeValue("lastModified", Now)
             Framework.Save()
+        End Sub
+
+        ' Removes the contact, its group memberships, activities, notes and histories.
+        Public Sub Delete()
+            Dim strID As String = Element.@id
+            Framework.Document.Root.Descendants().Where(Function(e) e.Name <> "User" AndAlso String.Equals(CStr(e.@contact), strID, StringComparison.OrdinalIgnoreCase)).Remove()
+            Element.Remove()
+            Framework.Save()
+        End Sub
+
+        Public Sub AddNote(ByVal strText As String)
+            Framework.Document.Root.Element("Notes").Add(New XElement("Note", New XAttribute("id", Guid.NewGuid().ToString()), New XAttribute("contact", CStr(Element.@id)),
+                New XAttribute("date", Now), New XAttribute("owner", Framework.User_Contact()), strText))
+            Update()
         End Sub
 
     End Class
@@ -434,6 +456,13 @@ Namespace Act.Framework.Groups
                 Return Element.@name
             End Get
         End Property
+
+        Public Sub AddContact(ByVal ACTContact As Contacts.Contact)
+            If Not Element.Elements("Member").Any(Function(m) String.Equals(m.@contact, ACTContact.ID.ToString, StringComparison.OrdinalIgnoreCase)) Then
+                Element.Add(New XElement("Member", New XAttribute("contact", ACTContact.ID.ToString)))
+                Framework.Save()
+            End If
+        End Sub
 
         ' The group's own members.
         Public Function GetContacts() As Contacts.ContactList
