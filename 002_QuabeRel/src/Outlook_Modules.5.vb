@@ -130,6 +130,14 @@ Partial Module Outlook_Modules
 
             User_Database_Settings(iUserIndex).bolIncludePrivateActivities = .Fields("Include_Private_Activities").Value
             User_Database_Settings(iUserIndex).bolAbreviateTags = .Fields("Abbreviate_Tags").Value
+            User_Database_Settings(iUserIndex).bolTagCalls = .Fields("Tag_Calls").Value
+            User_Database_Settings(iUserIndex).strTagCallsText = Check_For_Null(.Fields("Tag_Calls_Text"))
+            User_Database_Settings(iUserIndex).bolTagMeetings = .Fields("Tag_Meetings").Value
+            User_Database_Settings(iUserIndex).strTagMeetingsText = Check_For_Null(.Fields("Tag_Meetings_Text"))
+            User_Database_Settings(iUserIndex).bolTagTodos = .Fields("Tag_Todos").Value
+            User_Database_Settings(iUserIndex).strTagTodosText = Check_For_Null(.Fields("Tag_Todos_Text"))
+            User_Database_Settings(iUserIndex).bolModifyCalendar = .Fields("Modify_Calendar_Subject").Value
+            User_Database_Settings(iUserIndex).bolModifyTasks = .Fields("Modify_Tasks_Subject").Value
             User_Database_Settings(iUserIndex).bolActivityDateFilterEnabled = .Fields("ActivitiesDateFilterEnabled").Value
             If IsDate(.Fields("ActivitiesDateFilter").Value) Then
                 User_Database_Settings(iUserIndex).dActivityDateFilter = .Fields("ActivitiesDateFilter").Value

@@ -20,11 +20,15 @@ Partial Module Outlook_Modules
             If bolCancelConversion Then Exit For
             If Set_Up_User_Synchronization(iUserIndex) Then
                 Total_Records_To_Be_Deleted = 0
+                Contacts_In_Scope = New Dictionary(Of Guid, Act.Framework.Contacts.Contact)
                 If User_Database_Settings(iUserIndex).bolSyncContacts And User_Database_Settings(iUserIndex).iFilteringType <> ContactFilterType.DonotConvert Then
                     Synchronize_Contacts(iUserIndex)
                 End If
+                If Not bolCancelConversion Then Synchronize_Activities(iUserIndex)
                 If Not bolCancelConversion Then Preview_Records_To_Be_Deleted(iUserIndex)
                 Close_Contact_Index()
+                Close_Activity_Synchronization_Database()
+                Close_Tasks_Synchronization_Database()
                 Report_Statistics(iUserIndex)
                 If Not bolCancelConversion Then
                     Update_Conversion_Date_For_User(User_Database_Settings(iUserIndex).strACTUniqueID, dRunStart, Updater_DB_Contacts.Update_Contacts_And_Activities_Date)
@@ -73,10 +77,7 @@ Partial Module Outlook_Modules
         End If
         With User_Database_Settings(iUserIndex)
             .Statistics.dContactConversionBegin = Now
-            If .iFilteringType = ContactFilterType.ConvertCalendarOnly Or .iFilteringType = ContactFilterType.ConvertOnlyCalendarAndTodos Then
-                Create_Calendar_Conversion_Array(.strACTUniqueID, .bolIncludePrivateActivities, .bolIncludePrivateContacts, .bolMatchManagerField)
-            End If
-            For Each ACTContact In Select_ACT_Contacts(.iFilteringType, .strGroupID, .bolIncludeSubgroups, .strLookupACTFieldID, .iLookupComparer, .strLookupFieldValue, .strLookupACTFieldType, .bolIncludePrivateContacts, .strFilenameAsContactInput)
+            For Each ACTContact In Select_In_Scope(iUserIndex)
                 System.Windows.Forms.Application.DoEvents()
                 If bolCancelConversion Then Exit For
                 .Statistics.iACTContactsNumberChecked += 1
@@ -89,6 +90,21 @@ Partial Module Outlook_Modules
         End With
 
     End Sub
+
+    ' The contacts the run takes (the user's filter), which the activities follow too.
+    Private Contacts_In_Scope As Dictionary(Of Guid, Act.Framework.Contacts.Contact)
+
+    Private Function Select_In_Scope(ByVal iUserIndex As Integer) As List(Of Act.Framework.Contacts.Contact)
+        Dim Selected As List(Of Act.Framework.Contacts.Contact)
+        With User_Database_Settings(iUserIndex)
+            If .iFilteringType = ContactFilterType.ConvertCalendarOnly Or .iFilteringType = ContactFilterType.ConvertOnlyCalendarAndTodos Then
+                Create_Calendar_Conversion_Array(.strACTUniqueID, .bolIncludePrivateActivities, .bolIncludePrivateContacts, .bolMatchManagerField)
+            End If
+            Selected = Select_ACT_Contacts(.iFilteringType, .strGroupID, .bolIncludeSubgroups, .strLookupACTFieldID, .iLookupComparer, .strLookupFieldValue, .strLookupACTFieldType, .bolIncludePrivateContacts, .strFilenameAsContactInput)
+        End With
+        Contacts_In_Scope = Selected.ToDictionary(Function(c) c.ID)
+        Return Selected
+    End Function
 
     ''' <summary>
     ''' One ACT! contact. A new one becomes an Outlook contact. For a paired one, an ACT! change (or
@@ -544,6 +560,8 @@ Error_Handler:
         With User_Database_Settings(iUserIndex).Statistics
             PCRM_Status_Handling_Module(User_Database_Settings(iUserIndex).strACTUsername & ": " & .iACTContactsNumberChecked & " ACT! contacts checked, " & .iOutlookContactsAdded & " added to Outlook, " & .iOutlookContactsUpdated & " updated in Outlook, " & .iOutlookContactsRemoved & " removed from Outlook, " & _
                                         .iACTContactsAdded & " added to ACT!, " & .iACTContactsUpdated & " updated in ACT!, " & .iACTContactsRemoved & " removed from ACT!.", True, 0)
+            PCRM_Status_Handling_Module(User_Database_Settings(iUserIndex).strACTUsername & ": calendar " & .iOutlookCalendarAdded & " added to Outlook, " & .iOutlookCalendarUpdated & " updated in Outlook, " & .iOutlookCalendarRemoved & " removed from Outlook, " & .iACTCalendarAdded & " added to ACT!, " & .iACTCalendarUpdated & " updated in ACT!, " & .iACTCalendarRemoved & " removed from ACT!; tasks " & _
+                                        .iOutlookTasksAdded & " added to Outlook, " & .iOutlookTasksUpdated & " updated in Outlook, " & .iOutlookTasksRemoved & " removed from Outlook, " & .iACTTasksAdded & " added to ACT!, " & .iACTTasksUpdated & " updated in ACT!, " & .iACTTasksRemoved & " removed from ACT!.", True, 0)
         End With
     End Sub
 

@@ -351,18 +351,34 @@ Namespace Act.Framework.Activities
 
         ' Every activity: meetings, calls and to-dos.
         Public Function GetActivities(ByVal sortCriteria As Object) As List(Of Activity)
-            Return Framework.Document.Root.Element("Activities").Elements("Activity").Select(Function(a) New Activity(a)).ToList()
+            Return Framework.Document.Root.Element("Activities").Elements("Activity").Select(Function(a) New Activity(Framework, a)).ToList()
+        End Function
+
+        ' A new activity ("Meeting", "Call" or "ToDo") with a contact, kept once it is updated.
+        Public Function CreateActivity(ByVal strType As String, ByVal ContactID As Guid) As Activity
+            Dim element As New XElement("Activity", New XAttribute("id", Guid.NewGuid().ToString()), New XAttribute("type", strType), New XAttribute("contact", ContactID.ToString()),
+                                        New XAttribute("priority", 1), New XAttribute("owner", Framework.User_Contact()))
+            Framework.Document.Root.Element("Activities").Add(element)
+            Return New Activity(Framework, element)
         End Function
 
     End Class
 
     Public Class Activity
 
+        Private ReadOnly Framework As ActFramework
         Friend ReadOnly Element As XElement
 
-        Friend Sub New(ByVal element As XElement)
+        Friend Sub New(ByVal framework As ActFramework, ByVal element As XElement)
+            Me.Framework = framework
             Me.Element = element
         End Sub
+
+        Public ReadOnly Property ActivityId As Guid
+            Get
+                Return New Guid(CStr(Element.@id))
+            End Get
+        End Property
 
         ' "Meeting", "Call" or "ToDo".
         Public ReadOnly Property ActivityType As String
@@ -377,9 +393,55 @@ Namespace Act.Framework.Activities
             End Get
         End Property
 
+        Public Property Regarding As String
+            Get
+                Return Element.@regarding & ""
+            End Get
+            Set(ByVal value As String)
+                Element.SetAttributeValue("regarding", value)
+            End Set
+        End Property
+
+        Public Property StartTime As Date
+            Get
+                Return Xml.XmlConvert.ToDateTime(Element.@start, Xml.XmlDateTimeSerializationMode.Local)
+            End Get
+            Set(ByVal value As Date)
+                Element.SetAttributeValue("start", value)
+            End Set
+        End Property
+
+        Public Property EndTime As Date
+            Get
+                Return Xml.XmlConvert.ToDateTime(If(Element.@end, Element.@start), Xml.XmlDateTimeSerializationMode.Local)
+            End Get
+            Set(ByVal value As Date)
+                Element.SetAttributeValue("end", value)
+            End Set
+        End Property
+
+        ' 0 high, 1 medium, 2 low.
+        Public ReadOnly Property Priority As Integer
+            Get
+                Return CInt(Element.@priority)
+            End Get
+        End Property
+
         Public ReadOnly Property IsPrivate As Boolean
             Get
                 Return CStr(Element.@private) = "true"
+            End Get
+        End Property
+
+        Public ReadOnly Property IsCleared As Boolean
+            Get
+                Return CStr(Element.@cleared) = "true"
+            End Get
+        End Property
+
+        Public ReadOnly Property HasAlarm As Boolean
+            Get
+                Return CStr(Element.@alarm) = "true"
             End Get
         End Property
 
@@ -389,11 +451,29 @@ Namespace Act.Framework.Activities
             End Get
         End Property
 
-        Public ReadOnly Property ActivityId As Guid
+        ' The name of the user who manages the activity.
+        Public ReadOnly Property OwnerName As String
             Get
-                Return New Guid(CStr(Element.@id))
+                Return Framework.User_Name(Element.@owner)
             End Get
         End Property
+
+        Public ReadOnly Property LastModified As Date
+            Get
+                Return If(Element.@lastModified Is Nothing, Date.MinValue, Xml.XmlConvert.ToDateTime(Element.@lastModified, Xml.XmlDateTimeSerializationMode.Local))
+            End Get
+        End Property
+
+        ' Writes the activity back to the database, stamped with the time of the change.
+        Public Sub Update()
+            Element.SetAttributeValue("lastModified", Now)
+            Framework.Save()
+        End Sub
+
+        Public Sub Delete()
+            Element.Remove()
+            Framework.Save()
+        End Sub
 
     End Class
 

@@ -205,12 +205,13 @@ Namespace Microsoft.Office.Interop.Outlook
             Folder.Owner.Save()
         End Sub
 
-        ' Every settable property with a value, and the user properties.
+        ' Every settable property that differs from a new item's, and the user properties.
         Friend Function ToXml() As XElement
             Dim x As New XElement("Item")
+            Dim Blank As OutlookItem = Create(Folder)
             For Each p As PropertyInfo In [GetType]().GetProperties().Where(Function(q) q.CanWrite)
                 Dim v As Object = p.GetValue(Me)
-                If v IsNot Nothing AndAlso Not v.Equals(If(p.PropertyType.IsValueType, Activator.CreateInstance(p.PropertyType), "")) Then
+                If v IsNot Nothing AndAlso Not v.Equals(p.GetValue(Blank)) Then
                     x.Add(New XElement(p.Name, If(TypeOf v Is Date, CDate(v).ToString("o"), v.ToString())))
                 End If
             Next
@@ -343,10 +344,21 @@ Namespace Microsoft.Office.Interop.Outlook
 
     Public Class AppointmentItem
         Inherits OutlookItem
+        Public Property Start As Date
+        Public Property [End] As Date
+        Public Property ReminderSet As Boolean
+        Public Property Importance As Integer = 1
+        Public Property Sensitivity As Integer
     End Class
 
     Public Class TaskItem
         Inherits OutlookItem
+        Public Property StartDate As Date
+        Public Property DueDate As Date
+        Public Property Complete As Boolean
+        Public Property ReminderSet As Boolean
+        Public Property Importance As Integer = 1
+        Public Property Sensitivity As Integer
     End Class
 
     Public Class UserProperties
