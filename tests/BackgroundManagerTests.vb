@@ -123,7 +123,7 @@ Public Class BackgroundManagerTests
         Set_Registry_Data(10, 1)
         Set_Registry_Data(6, DateAdd(DateInterval.Minute, -1, Now))
         Dim messages = Dialogs_Shown(Sub() Manager.Timer1_Tick(Nothing, EventArgs.Empty))
-        Assert.Equal({"Error on Run_File_In_Windows. File: " & strHome & "\QuabeRel.exe does not exist."}, messages)
+        Assert.Equal({"Error on Run_File_In_Windows. File: " & Path.Combine(strHome, "QuabeRel.exe") & " does not exist."}, messages)
     End Sub
 
     <Fact>

@@ -137,10 +137,12 @@ Public Class frmBackgroundManager
         iSyncOption = Val(Get_Application_Registry_Data(2))
         If Val(Get_Application_Registry_Data(10)) = 1 And Val(Get_Application_Registry_Data(1)) <> 1 _
                 And Allowed_Time(dNow) = dNow Then
+            ' HomeDir ends with a backslash as the main program keeps it; the program's path is
+            ' joined with this system's separator, which the program's start needs to find its own
+            ' folder.
             strHomeDir = Get_Application_Registry_Data(0)
-            If Strings.Right(strHomeDir, 1) <> "\" Then strHomeDir = strHomeDir & "\"
             Set_Registry_Data(1, 1)
-            Run_File_In_Windows(strHomeDir & Background_Program, "-B")
+            Run_File_In_Windows(strHomeDir.TrimEnd("\"c, "/"c) & IO.Path.DirectorySeparatorChar & Background_Program, "-B")
             Schedule_Next_Action(dNow, True)
         Else
             Schedule_Next_Action(dNow, False)

@@ -57,6 +57,17 @@ Partial Module Outlook_Modules
             End If
             Setup_Global_Array_Of_Fields_To_Convert()
             If .iUserFileAsCustomSetting = 0 Then Construct_FileAs_Structure(iUserIndex)
+            ' The command line's choices: -F converts the contacts of a file, with its file
+            ' action (-FN/-FR/-FD); -F and -FS are full runs, which pass no updater date.
+            If bolBackgroundConvertFromFile Then
+                .iFilteringType = ContactFilterType.ConvertFromFile
+                .strFilenameAsContactInput = strBackgroundFilename
+                .iFilenamePostProcessing = iBackgroundFilenameFullSyncFileAction
+            End If
+            If bolBackgroundConvertFromFile Or bolBackgroundFilenameFullSync Then
+                .bolContactsUpdaterEnabled = False
+                .bolActivityUpdaterEnabled = False
+            End If
         End With
         Current_Database_Settings.bolIgnoreUpdateDates = frmMainInterface.chkIgnoreUpdateDates.Checked
         Return True
@@ -86,6 +97,13 @@ Partial Module Outlook_Modules
             Next
             If Not bolCancelConversion And .bolSyncContactsAddNewOutlookToACT Then Add_New_Outlook_Contacts_To_ACT(iUserIndex)
             If Not bolCancelConversion Then Find_Contacts_To_Be_Deleted(iUserIndex)
+            ' A contacts file is renamed (1) or deleted (2) once it has been converted.
+            If Not bolCancelConversion And .iFilteringType = ContactFilterType.ConvertFromFile Then
+                Select Case .iFilenamePostProcessing
+                    Case 1 : Rename(.strFilenameAsContactInput, .strFilenameAsContactInput & "." & Format(Now, "yyyyMMddHHmmss"))
+                    Case 2 : Kill(.strFilenameAsContactInput)
+                End Select
+            End If
             .Statistics.dContactConversionEnd = Now
         End With
 
@@ -102,6 +120,8 @@ Partial Module Outlook_Modules
             End If
             Selected = Select_ACT_Contacts(.iFilteringType, .strGroupID, .bolIncludeSubgroups, .strLookupACTFieldID, .iLookupComparer, .strLookupFieldValue, .strLookupACTFieldType, .bolIncludePrivateContacts, .strFilenameAsContactInput)
         End With
+        ' -GUID on the command line takes one contact.
+        If bolBackgroundGUIDProcessing Then Selected.RemoveAll(Function(c) Not String.Equals(c.ID.ToString, strBackgroundGUIDToProcess, StringComparison.OrdinalIgnoreCase))
         Contacts_In_Scope = Selected.ToDictionary(Function(c) c.ID)
         Return Selected
     End Function

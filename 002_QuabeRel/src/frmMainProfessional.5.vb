@@ -27,7 +27,8 @@ Partial Friend Class frmMainProfessional
         ' Set before the first step that can fail, so the handler's message names this section.
         strErrorNumber = "P10001"
         With rstUsers
-            strSearchString = "ACT_Item_ID = " & Search_String_Quote_Fixer(txtCurrentUserID.Text)
+            ' -ID on the command line names the ACT! user whose settings are used.
+            strSearchString = "ACT_Item_ID = " & Search_String_Quote_Fixer(If(bolBackgroundIDProcessing, strBackgroundIdToProcess, txtCurrentUserID.Text))
             .Find(strSearchString)
             ' Find leaves the cursor on the matching row, and the copy below is taken from that
             ' position. The count goes from 0 to 1, so the settings array holds one entry, at
