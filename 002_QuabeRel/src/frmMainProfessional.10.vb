@@ -322,7 +322,7 @@ ErrorHandler:
         Display_HTML_Page(Reseller_Pages.strReseller_Purchase_Page_1_Users, True)
     End Sub
 
-    Private Sub RetrieveProperty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RetrieveProperty.Click
+    Private Sub RetrieveProperty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RetrieveProperty.Click, MenuItem22.Click
         Dim frmNewDialog As New frmRetrieveUserFields
 
         frmNewDialog.ShowDialog()

@@ -1344,6 +1344,7 @@ Partial Friend Class frmMainProfessional
         Me.ListFieldsToConvert.FullRowSelect = True
         Me.ListFieldsToConvert.Location = New System.Drawing.Point(5, 23)
         Me.ListFieldsToConvert.Name = "ListFieldsToConvert"
+        Me.ListFieldsToConvert.ContextMenu = Me.ACT_Field_Context_Menu
         Me.ListFieldsToConvert.Size = New System.Drawing.Size(433, 210)
         Me.ListFieldsToConvert.TabIndex = 98
         Me.ListFieldsToConvert.UseCompatibleStateImageBehavior = False
@@ -1372,6 +1373,7 @@ Partial Friend Class frmMainProfessional
         Me.ListNewOutlookFields.FullRowSelect = True
         Me.ListNewOutlookFields.Location = New System.Drawing.Point(488, 23)
         Me.ListNewOutlookFields.Name = "ListNewOutlookFields"
+        Me.ListNewOutlookFields.ContextMenu = Me.Outlook_Field_Context_Menu
         Me.ListNewOutlookFields.Size = New System.Drawing.Size(196, 210)
         Me.ListNewOutlookFields.TabIndex = 97
         Me.ListNewOutlookFields.UseCompatibleStateImageBehavior = False

@@ -264,8 +264,8 @@ Error_Handler:
 
     Public Sub popupClearOutlookEntry_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles popupClearOutlookEntry.Click
         If Not Current_Field_To_Convert Is Nothing Then
-            ' The item needs at least four subitems, or this index throws.
-            Current_Field_To_Convert.SubItems.Item(3).Text = ""
+            ' Column 2 holds the matched Outlook field.
+            Current_Field_To_Convert.SubItems.Item(2).Text = ""
         End If
     End Sub
 

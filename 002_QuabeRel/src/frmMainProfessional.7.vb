@@ -43,7 +43,7 @@ Partial Friend Class frmMainProfessional
 		
 	End Sub
 	
-	Private Sub UnsetACTFieldMatch_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnsetACTFieldMatch.Click
+	Private Sub UnsetACTFieldMatch_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnsetACTFieldMatch.Click, MenuItem19.Click
 		
 		If Not Current_Field_To_Convert Is Nothing Then
 			
@@ -55,14 +55,14 @@ Partial Friend Class frmMainProfessional
         End If
 	End Sub
 	
-	Private Sub AddProperty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddProperty.Click
+	Private Sub AddProperty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddProperty.Click, MenuItem20.Click
 		Dim frmOutlookprops As New frmAddOutlookUserProperty
         ' The form opens modelessly, so this handler returns before any property is added.
         frmOutlookprops.Show()
 		Exit Sub
 	End Sub
 	
-    Private Sub RemoveProperty_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveProperty.Click
+    Private Sub RemoveProperty_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveProperty.Click, MenuItem21.Click
 		Dim iAnswer As Short
 		Dim rsOutlookFields As New ADODB.Recordset
         Dim item As ListViewItem
