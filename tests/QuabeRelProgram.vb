@@ -65,6 +65,8 @@ Friend Module QuabeRelProgram
     ' and the Outlook stand-in's folders empty.
     Sub Fresh_Synchronization()
         Log_In_To_Sample()
+        ' Mapping fields (another test) turns Force Overwrite on; a user starts with it off.
+        Main.chkIgnoreUpdateDates.Checked = False
         For Each strTable As String In {"SyncContacts_User1", "User1_Activities", "User1_Tasks"}
             Act_On_Records("Delete * from " & strTable, "test")
         Next

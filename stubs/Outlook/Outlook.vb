@@ -15,7 +15,7 @@ Namespace Microsoft.Office.Interop.Outlook
     Public Class Application
 
         Public Function GetNamespace(ByVal strType As String) As [NameSpace]
-            Return New [NameSpace](New Store())
+            Return New [NameSpace]()
         End Function
 
         Public Sub Quit()
@@ -25,11 +25,11 @@ Namespace Microsoft.Office.Interop.Outlook
 
     Public Class [NameSpace]
 
-        Private ReadOnly Folders As Store
-
-        Friend Sub New(ByVal store As Store)
-            Folders = store
-        End Sub
+        Private ReadOnly Property Folders As Store
+            Get
+                Return Store.Current()
+            End Get
+        End Property
 
         Public Sub Logon(Optional ByVal Profile As Object = Nothing, Optional ByVal Password As Object = Nothing, Optional ByVal ShowDialog As Object = Nothing, Optional ByVal NewSession As Object = Nothing)
         End Sub
@@ -72,17 +72,42 @@ Namespace Microsoft.Office.Interop.Outlook
 
     End Class
 
-    ' The three default folders and the file they are kept in.
+    ' The three default folders and the file they are kept in. Every Application of a process
+    ' shares one store, read again when another process has written the file since.
     Friend Class Store
 
         Friend ReadOnly All As New List(Of MAPIFolder)
         Private ReadOnly strFile As String
+        Private dWritten As Date
+        Private Shared Shared_Store As Store
+
+        Friend Shared Function Current() As Store
+            Dim strFile As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "OutlookStandIn", "Outlook.xml")
+            If Shared_Store Is Nothing OrElse Shared_Store.strFile <> strFile Then
+                Shared_Store = New Store()
+            ElseIf Written(strFile) <> Shared_Store.dWritten Then
+                Shared_Store.Load()
+            End If
+            Return Shared_Store
+        End Function
+
+        Private Shared Function Written(ByVal strFile As String) As Date
+            Return If(IO.File.Exists(strFile), IO.File.GetLastWriteTimeUtc(strFile), Date.MinValue)
+        End Function
 
         Friend Sub New()
             strFile = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "OutlookStandIn", "Outlook.xml")
             All.Add(New MAPIFolder(Me, 10, "Contacts"))
             All.Add(New MAPIFolder(Me, 9, "Calendar"))
             All.Add(New MAPIFolder(Me, 13, "Tasks"))
+            Load()
+        End Sub
+
+        Private Sub Load()
+            For Each f As MAPIFolder In All
+                f.Items.List.Clear()
+            Next
+            dWritten = Written(strFile)
             If IO.File.Exists(strFile) Then
                 For Each xFolder As XElement In XDocument.Load(strFile).Root.Elements("Folder")
                     Dim f As MAPIFolder = Folder(CInt(xFolder.@type))
@@ -101,6 +126,7 @@ Namespace Microsoft.Office.Interop.Outlook
             IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strFile))
             Call New XDocument(New XElement("Outlook", All.Select(Function(f) New XElement("Folder", New XAttribute("type", f.iType),
                 f.Items.List.Select(Function(i) i.ToXml()))))).Save(strFile)
+            dWritten = Written(strFile)
         End Sub
 
     End Class
