@@ -152,6 +152,9 @@ Module RegistryRoutines
 
             ' Query the SubKey of this Key's Value
             strData = objRegKey.GetValue(strRegSubKey)
+            ' Closed keys are read again, and written at once, so the two programs see each other's
+            ' changes.
+            objRegKey.Close()
 
             Select Case True
                 Case strData Is Nothing
@@ -193,6 +196,7 @@ Module RegistryRoutines
 
             'Set the Registry Subkey Value
             strRegKeyPath1.SetValue(strRegSubKey, varRegData)
+            strRegKeyPath1.Close()
 
         Catch Err As Exception
             MsgBox("Error on Create_Key_Value: " & Err.Message)
