@@ -22,6 +22,8 @@ Public Class BackgroundTests
             Our_License_Manager.Create_Hidden_Key()
             Our_License_Manager.UserRegistry5 = Our_License_Manager.VBarEncrypt(495)
         End If
+        ' No background run left going by an earlier one.
+        BackgroundManager.Set_Registry_Data(1, 0)
         Flush_Registry()
     End Sub
 
