@@ -110,6 +110,9 @@ Module Registry_Routines
             ' throws, a message box shows, and "" is still returned.
             sysKey = oRootKey.OpenSubKey(strRegKeyPath)
             myReg = sysKey.GetValue(strRegSubKey)
+            ' Closed keys are read again, and written at once, so the two programs see each other's
+            ' changes.
+            sysKey.Close()
             If myReg Is Nothing Then
                 Return ""
             Else
@@ -136,6 +139,7 @@ Module Registry_Routines
             ' and an Integer as REG_DWORD. Errors are shown in a message box and not passed to the
             ' caller.
             oRootKey.SetValue(strRegSubKey, varRegData)
+            oRootKey.Close()
 
         Catch ex As Exception
 
