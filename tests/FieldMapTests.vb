@@ -84,6 +84,8 @@ Public Class FieldMapTests
         Outlook_Field("Region Code").Selected = True
         Dialogs_Shown(Sub() Main.MenuItem21.PerformClick())
         Assert.Null(Outlook_Field("Region Code"))
+        ' Under Mono the list's Click follows its context menu, with nothing selected any more.
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.ListNewOutlookFields, {EventArgs.Empty})
         rst = New ADODB.Recordset
         Open_Records("Outlook_Fields", ADODB.CursorLocationEnum.adUseServer, "test", rst)
         Assert.Equal(0, rst.RecordCount)

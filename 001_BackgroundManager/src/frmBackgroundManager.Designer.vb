@@ -75,7 +75,7 @@ Partial Class frmBackgroundManager
         '
         'Timer1
         '
-        Me.Timer1.Enabled = True
+        Me.Timer1.Enabled = False
         Me.Timer1.Interval = 10000
         '
         'frmBackgroundManager

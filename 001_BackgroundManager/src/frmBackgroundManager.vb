@@ -19,6 +19,8 @@ Public Class frmBackgroundManager
         Else
             Schedule_Next_Action(Now, False)
         End If
+        ' The timer starts once the registry key is there, so a first start's message shows once.
+        Timer1.Start()
 
     End Sub
 

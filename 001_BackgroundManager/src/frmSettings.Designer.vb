@@ -131,7 +131,6 @@ Partial Class frmSettings
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(355, 130)
-        Me.ControlBox = False
         Me.Controls.Add(Me.lblTimeDateheading)
         Me.Controls.Add(Me.ComboTimeOfDayMinutes)
         Me.Controls.Add(Me.ComboTimeOfDataHours)
@@ -146,6 +145,7 @@ Partial Class frmSettings
         Me.Name = "frmSettings"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Background 123 Synchronizer Settings"
+        Me.ControlBox = False
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

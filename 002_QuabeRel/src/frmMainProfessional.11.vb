@@ -202,9 +202,9 @@ Partial Friend Class frmMainProfessional
     Private Sub MenuItem67_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem67.Click
 
         ' Working_Directory is joined to the file name with no separator, so it must end with one.
-        ' Process.Start opens the log in whatever program Windows associates with .txt files.
+        ' The log opens in the program associated with .txt files, or its path goes to the clipboard.
         If My.Computer.FileSystem.FileExists(Working_Directory & "pcrmlog.txt") = True Then
-            System.Diagnostics.Process.Start(Working_Directory & "pcrmlog.txt")
+            Display_HTML_Page(Working_Directory & "pcrmlog.txt", True)
         Else
             MsgBox("There is no log file (pcrmlog.txt). You must run the software in the background first.")
         End If

@@ -38,7 +38,9 @@ Partial Friend Class frmMainProfessional
 	
 	Private Sub ListNewOutlookFields_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListNewOutlookFields.Click
 		
-		' The last clicked Outlook field becomes the target for AddOutlookField.
+		' The last clicked Outlook field becomes the target for AddOutlookField. Under Mono the
+		' Click also comes after a context menu has removed the selected field.
+		If ListNewOutlookFields.SelectedItems.Count = 0 Then Exit Sub
 		Current_Outlook_Item = ListNewOutlookFields.SelectedItems.Item(0)
 		
 	End Sub

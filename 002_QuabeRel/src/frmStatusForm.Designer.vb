@@ -109,7 +109,6 @@ Partial Class frmStatusForm
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(701, 255)
-        Me.ControlBox = False
         Me.Controls.Add(Me.listErrorWarnings)
         Me.Controls.Add(Me.CloseStatus)
         Me.Controls.Add(Me.StatusBar1)
@@ -123,6 +122,7 @@ Partial Class frmStatusForm
         Me.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.ShowInTaskbar = False
         Me.Text = "123 Synchronizer Conversion Status"
+        Me.ControlBox = False
         CType(Me.PictureStop, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.StatusBarPanel1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.StatusBarPanel2, System.ComponentModel.ISupportInitialize).EndInit()

@@ -65,7 +65,6 @@ Partial Class frmActivationError
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(384, 105)
-        Me.ControlBox = False
         Me.Controls.Add(Me.btnIgnore)
         Me.Controls.Add(Me.btnRegisterManually)
         Me.Controls.Add(Me.btnTryAgain)
@@ -74,6 +73,7 @@ Partial Class frmActivationError
         Me.Name = "frmActivationError"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "License Activation Error"
+        Me.ControlBox = False
         Me.ResumeLayout(False)
 
     End Sub

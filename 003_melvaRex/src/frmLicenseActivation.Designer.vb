@@ -232,7 +232,6 @@ Partial Class frmLicenseActivation
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(312, 190)
-        Me.ControlBox = False
         Me.Controls.Add(Me.txtStatusBar)
         Me.Controls.Add(Me.txtUserEmailAddress)
         Me.Controls.Add(Me.txtUserCompany)
@@ -257,6 +256,7 @@ Partial Class frmLicenseActivation
         Me.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "License Activation"
+        Me.ControlBox = False
         CType(Me.Winsock1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
