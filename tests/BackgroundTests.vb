@@ -15,14 +15,9 @@ Public Class BackgroundTests
         ' The interactive run that stores the Outlook folders, as a background run needs.
         Synchronize()
         Fresh_Outlook_And_Index()
-        ' The evaluation as the first start leaves it (the licence tests reset it).
-        Set_Registration_And_Encryption_Variables(29)
-        If Our_License_Manager.UserRegistry5 = "" Then
-            Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\Active Setup\Installed Components", False)
-            Our_License_Manager.Create_Hidden_Key()
-            Our_License_Manager.UserRegistry5 = Our_License_Manager.VBarEncrypt(495)
-        End If
-        ' No background run left going by an earlier one.
+        ' The programs' folder as HomeDir, as an installer writes it, and no background run left
+        ' going by an earlier one.
+        BackgroundManager.Set_Registry_Data(0, AppDomain.CurrentDomain.BaseDirectory)
         BackgroundManager.Set_Registry_Data(1, 0)
         Flush_Registry()
     End Sub
@@ -62,8 +57,6 @@ Public Class BackgroundTests
     <Fact>
     Public Sub The_background_manager_starts_a_background_synchronization_when_it_is_due()
         Dim manager As New BackgroundManager.frmBackgroundManager
-        BackgroundManager.Set_Registry_Data(0, AppDomain.CurrentDomain.BaseDirectory)
-        BackgroundManager.Set_Registry_Data(1, 0)
         BackgroundManager.Set_Registry_Data(2, 1)
         BackgroundManager.Set_Registry_Data(10, 1)
         BackgroundManager.Set_Registry_Data(6, DateAdd(DateInterval.Minute, -1, Now))
@@ -93,6 +86,20 @@ Public Class BackgroundTests
         names.Sort()
         Assert.Equal({"Evans", "Jones"}, names)
         Assert.False(File.Exists(strFile))
+    End Sub
+
+    <Fact>
+    Public Sub A_run_over_a_file_leaves_the_updater_date_for_the_changes_it_did_not_look_at()
+        Dim strFile As String = Path.Combine(Folder, "one.txt")
+        File.WriteAllLines(strFile, {"00000000-0000-0000-0000-000000001004"})
+        Assert.Equal(0, Run("-B"))
+        Change_ACT_Contact(Carla, "TBL_CONTACT.JOBTITLE", "Partner", Now)
+
+        Assert.Equal(0, Run("-B -F """ & strFile & """ -FN"))
+        Assert.Equal("Consultant", Outlook_Contact(Carla).JobTitle)
+
+        Assert.Equal(0, Run("-B"))
+        Assert.Equal("Partner", Outlook_Contact(Carla).JobTitle)
     End Sub
 
     <Fact>

@@ -24,7 +24,6 @@ Public Class CalendarTasksTests
         Set_User_Setting("Convert_Cleared_Activities", True)
         Set_User_Setting("Convert_Alarms", True)
         Set_User_Setting("Abbreviate_Tags", True)
-        Set_User_Setting("Modify_Calendar_Subject", True)
         Set_User_Setting("Add_Name_To_Subject_Line", True)
         Set_User_Setting("Add_Company_Name_To_Subject_Line", True)
         Set_User_Setting("Add_Date_To_Subject_Line", True)
@@ -42,10 +41,11 @@ Public Class CalendarTasksTests
         Assert.Equal(olImportance.olImportanceHigh, Item_Of(9, "M: Contract review").Importance)
         Assert.True(Item_Of(13, "T: Renew contract").Complete)
 
-        ' With the defaults the private ones are included, untagged to-dos and unabbreviated tags.
+        ' With the defaults of the first start the private ones are included, untagged to-dos,
+        ' unabbreviated tags, and name and company in the calendar's subjects only.
         Fresh_Synchronization()
         Synchronize()
-        Assert.Contains("Call: Price check", Subjects(9))
+        Assert.Contains("Call: Price check - Hank Hill - Hill Propane", Subjects(9))
         Assert.Equal(olSensitivity.olPrivate, Item_Of(9, "Call: Price check").Sensitivity)
         Assert.Equal({"Order samples - 12/22/2026", "Send proposal - 12/19/2026"}, Subjects(13))
     End Sub
@@ -65,7 +65,7 @@ Public Class CalendarTasksTests
         doc.Save(Pad)
         Synchronize()
         Assert.Equal(1, User_Database_Settings(0).Statistics.iOutlookCalendarUpdated)
-        Assert.Contains("Mtng: Project start", Subjects(9))
+        Assert.Contains("Mtng: Project start - Carla Cortez - Cortez Consulting", Subjects(9))
 
         Dim appointment As Object = CreateObject("Outlook.Application").GetNamespace("MAPI").GetDefaultFolder(9).Items.Add()
         appointment.Subject = "Board meeting"

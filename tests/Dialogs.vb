@@ -12,6 +12,8 @@ Friend Module Dialogs
         Dim closer As New Timer With {.Interval = 100}
         AddHandler closer.Tick,
             Sub()
+                ' A form shown again after it was closed (a default instance) is answered again.
+                handled.RemoveWhere(Function(f) Not f.Visible)
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                     If handled.Contains(f) OrElse Not f.Modal Then Continue For
                     handled.Add(f)

@@ -49,11 +49,14 @@ Friend Module QuabeRelProgram
         Return strCopy
     End Function
 
-    ' Browse's path: logs in to a fresh sample database as its administrator, given in the retry
-    ' dialog, and sets the program up for it with full synchronization.
+    ' Browse's path with no admin login stored: logs in to a fresh sample database as its
+    ' administrator, given in the retry dialog, and sets the program up for it with full
+    ' synchronization.
     Function Log_In_To_Sample() As List(Of String)
         ACT_Admin_Username = ""
         ACT_Admin_Password = ""
+        Current_Database_Settings.strAdminUsername = ""
+        Current_Database_Settings.strAdminPassword = ""
         Pad = Sample_Database()
         Return Dialogs_Shown(Sub() Assert.True(Main.Open_New_ACT_Database_Login_And_Set_All_Fields(Pad, True)), AddressOf Give_Admin_Login)
     End Function
@@ -61,9 +64,14 @@ Friend Module QuabeRelProgram
     ' The sample database the program is logged in to.
     Friend Pad As String
 
-    ' A fresh start for a synchronization: logged in to a fresh sample database, the index tables
-    ' and the Outlook stand-in's folders empty.
+    ' A fresh start for a synchronization: a new evaluation with its full counter, as the first
+    ' start creates it, logged in to a fresh sample database, the index tables and the Outlook
+    ' stand-in's folders empty.
     Sub Fresh_Synchronization()
+        Set_Registration_And_Encryption_Variables(29)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\Active Setup\Installed Components", False)
+        Our_License_Manager.Create_Hidden_Key()
+        Our_License_Manager.UserRegistry5 = Our_License_Manager.VBarEncrypt(495)
         Log_In_To_Sample()
         ' Mapping fields (another test) turns Force Overwrite on; a user starts with it off.
         Main.chkIgnoreUpdateDates.Checked = False
@@ -87,10 +95,10 @@ Friend Module QuabeRelProgram
         screen.Close()
     End Function
 
-    ' Stores a setting of the user's row, as the main form's controls do.
-    Sub Set_User_Setting(ByVal strColumn As String, ByVal Value As Object)
+    ' Stores a setting of the user's row (or of another settings table), as the main form's controls do.
+    Sub Set_User_Setting(ByVal strColumn As String, ByVal Value As Object, Optional ByVal strTable As String = "Users")
         Dim rstUser As New ADODB.Recordset
-        Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "test", rstUser)
+        Open_Records(strTable, ADODB.CursorLocationEnum.adUseServer, "test", rstUser)
         rstUser.Fields(strColumn).Value = Value
         rstUser.Update()
         Close_Records(rstUser)

@@ -58,6 +58,45 @@ Public Class SynchronizationTests
     End Sub
 
     <Fact>
+    Public Sub Settings_changed_on_the_main_form_take_effect_at_the_next_synchronization()
+        ' The user's settings on the form, as Browse shows them after the login.
+        Main.Display_User_Information(Anna, "Anna Admin")
+        Main.ComboWhatToPutInCategories.SelectedIndex = 1
+        Main.ComboDominantDatabase.SelectedIndex = 1
+        Try
+            ' The Synchronize button saves the changed settings before it opens its screen.
+            Dialogs_Shown(Sub() Main.Button6.PerformClick(),
+                          Sub(f As Form)
+                              If TypeOf f Is frmPreConvertScreen Then CType(f, frmPreConvertScreen).Button1.PerformClick()
+                              f.Close()
+                          End Sub)
+            Assert.Equal("Customers", Outlook_Contact(Carla).Categories)
+            Assert.Equal("Cortez, Carla (Cortez Consulting)", Outlook_Contact(Carla).FileAs)
+            Assert.Equal(1, Stored("Users", "SyncDominantDatabase"))
+        Finally
+            Main.ComboWhatToPutInCategories.SelectedIndex = 0
+            Current_Database_Settings.iConvertGroupsToCategories = 0
+            Set_User_Setting("Groups_Into_Outlook_Categories", 0, "Database_Setting")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub An_evaluation_takes_each_converted_contact_off_its_counter_and_converts_none_at_zero()
+        Synchronize()
+        Assert.Equal(89, Our_License_Manager.Counter_Remain)
+
+        Change_ACT_Contact(Carla, "TBL_CONTACT.JOBTITLE", "Partner", Now.AddMinutes(1))
+        Change_ACT_Contact("00000000-0000-0000-0000-000000001004", "TBL_CONTACT.JOBTITLE", "Partner", Now.AddMinutes(1))
+        Do While Our_License_Manager.Counter_Remain > 1
+            Our_License_Manager.Decrease_Counter()
+        Loop
+        Synchronize()
+        Assert.Equal(1, Counted().iOutlookContactsUpdated)
+        Assert.Equal(0, Our_License_Manager.Counter_Remain)
+        Assert.Contains("No eval convert quota left!", frmStatusFormDisplay.listErrorWarnings.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+    End Sub
+
+    <Fact>
     Public Sub Phone_numbers_FileAs_and_the_evaluation_limit_follow_their_settings()
         Synchronize()
         Dim saved As Database_Settings = Current_Database_Settings

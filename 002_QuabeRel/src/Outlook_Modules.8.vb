@@ -9,7 +9,8 @@ Partial Module Outlook_Modules
     ''' Synchronizes every user loaded into User_Database_Settings: logs in to ACT!, loads the field
     ''' map and the FileAs structure, starts Outlook when it isn't running and converts the ACT!
     ''' contacts that the user's filter selects. Stop (bolCancelConversion) ends the run between
-    ''' items; a run that was not stopped moves the user's updater dates to its start.
+    ''' items; a run that was not stopped and took all the user's contacts (no -F or -GUID) moves
+    ''' the user's updater dates to its start.
     ''' </summary>
     Public Sub Process_User_Contacts()
 
@@ -30,7 +31,7 @@ Partial Module Outlook_Modules
                 Close_Activity_Synchronization_Database()
                 Close_Tasks_Synchronization_Database()
                 Report_Statistics(iUserIndex)
-                If Not bolCancelConversion Then
+                If Not (bolCancelConversion Or bolBackgroundConvertFromFile Or bolBackgroundGUIDProcessing) Then
                     Update_Conversion_Date_For_User(User_Database_Settings(iUserIndex).strACTUniqueID, dRunStart, Updater_DB_Contacts.Update_Contacts_And_Activities_Date)
                 End If
             End If
@@ -155,6 +156,7 @@ Partial Module Outlook_Modules
                 End If
             End If
             If OutlookItem Is Nothing Then
+                If Not Take_Evaluation_Convert() Then Exit Sub
                 OutlookItem = oContacts.Items.Add(olContactItem)
                 Write_ACT_Contact_To_Outlook(ACTContact, OutlookItem, iUserIndex)
                 OutlookItem.Save()
@@ -168,6 +170,7 @@ Partial Module Outlook_Modules
                     If .iSyncDominantDatabase = 1 Then bolACTChanged = False Else bolOutlookChanged = False
                 End If
                 If bolACTChanged Then
+                    If Not Take_Evaluation_Convert() Then Exit Sub
                     If Current_Database_Settings.bolClearRecordBeforeUpdate Then Clear_Outlook_Fields(OutlookItem)
                     Write_ACT_Contact_To_Outlook(ACTContact, OutlookItem, iUserIndex)
                     OutlookItem.Save()
@@ -187,6 +190,15 @@ Error_Handler:
         PCRM_Status_Handling_Module("Error on synchronizing contact " & ACTContact.FullName & ". Error: " & Err.Description, True, 0)
 
     End Sub
+
+    ' Under an evaluation licence each contact converted to Outlook takes one off the licence
+    ' manager's counter; with none left, no more are converted.
+    Private Function Take_Evaluation_Convert() As Boolean
+        If Not bolTemporary_License Then Return True
+        If Our_License_Manager.Counter_Remain <= 0 Then Return False
+        Our_License_Manager.Decrease_Counter()
+        Return True
+    End Function
 
     ' The Outlook contacts that the index doesn't hold become ACT! contacts.
     Private Sub Add_New_Outlook_Contacts_To_ACT(ByVal iUserIndex As Integer)
@@ -582,6 +594,7 @@ Error_Handler:
                                         .iACTContactsAdded & " added to ACT!, " & .iACTContactsUpdated & " updated in ACT!, " & .iACTContactsRemoved & " removed from ACT!.", True, 0)
             PCRM_Status_Handling_Module(User_Database_Settings(iUserIndex).strACTUsername & ": calendar " & .iOutlookCalendarAdded & " added to Outlook, " & .iOutlookCalendarUpdated & " updated in Outlook, " & .iOutlookCalendarRemoved & " removed from Outlook, " & .iACTCalendarAdded & " added to ACT!, " & .iACTCalendarUpdated & " updated in ACT!, " & .iACTCalendarRemoved & " removed from ACT!; tasks " & _
                                         .iOutlookTasksAdded & " added to Outlook, " & .iOutlookTasksUpdated & " updated in Outlook, " & .iOutlookTasksRemoved & " removed from Outlook, " & .iACTTasksAdded & " added to ACT!, " & .iACTTasksUpdated & " updated in ACT!, " & .iACTTasksRemoved & " removed from ACT!.", True, 0)
+            If bolTemporary_License AndAlso Our_License_Manager.Counter_Remain <= 0 Then PCRM_Status_Handling_Module("No eval convert quota left!", True, 0)
         End With
     End Sub
 

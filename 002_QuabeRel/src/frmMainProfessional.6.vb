@@ -326,6 +326,8 @@ Err_Handler:
                                 Dyn_Set.Fields("bolNotesHistoryEmbedAttachments").Value = False
                                 Dyn_Set.Fields("Exclude_MyRecord_Activity_Modifications").Value = True
                                 Dyn_Set.Fields("FileAsUserOption").Value = 5
+                                Dyn_Set.Fields("Modify_Calendar_Subject").Value = True
+                                Dyn_Set.Fields("Modify_Tasks_Subject").Value = False
                                 ' These overwrite the "Default" form names set above, so the IPM
                                 ' message classes are what gets saved.
                                 Dyn_Set.Fields("Contact_Form").Value = "IPM.Contact"

@@ -381,25 +381,7 @@ ErrorHandler:
             Me.chkDefaultAreaCode.Checked = rsDBSettings.Fields("bolUseDefaultAreaCode").Value
             Me.txtDefaultAreaCode.Text = Check_For_DBNull_String_With_Value((rsDBSettings.Fields("DefaultAreaCode").Value))
 
-            ' The login and the synchronization read the database-wide settings from here.
-            With Current_Database_Settings
-                .strDatabasePath = Me.txtDatabase.Text
-                .strAdminUsername = ACT_Admin_Username
-                .strAdminPassword = ACT_Admin_Password
-                .bolMergeAddressLines = Me.chkMergeAddressLines.Checked
-                .bolMergePhoneNumbers = Me.chkMergePhoneNumbers.Checked
-                .strExtensionPhone = Me.txtExtensionPhone.Text
-                .bolAddCountryCode = Me.chkAddCountryCode.Checked
-                .strCountryCode = Me.txtCountryCode.Text
-                .bolRemoveAreaCodeLeadingZeroes = Me.chkRemoveLeadingZeroes.Checked
-                .strRemoveAreaCodeLeadingZeroesException = Split(Me.txtRemoveAreaCodeException.Text, ",")
-                .strSalesHeading = Me.txtSalesOpportunitiesHeader.Text
-                .strNotesHeading = Me.txtNotesHeading.Text
-                .strHistoryHeading = Me.txtHistoryHeading.Text
-                .iConvertGroupsToCategories = Me.ComboWhatToPutInCategories.SelectedIndex
-                .bolAreaCodeDefaultEnabled = Me.chkDefaultAreaCode.Checked
-                .strAreaCodeToUse = Me.txtDefaultAreaCode.Text
-            End With
+            Fill_Current_Database_Settings()
 
         End If
         Close_Records(rsDBSettings)
@@ -410,6 +392,29 @@ ErrorHandler:
         MsgBox("Error at " & strAccessing & " on Retrieve Overall Database Settings. Error: " & Err.Description)
         Resume Next
 
+    End Sub
+
+    ' The login and the synchronization read the database-wide settings from here, filled from the
+    ' form when they are loaded and when they are saved.
+    Private Sub Fill_Current_Database_Settings()
+        With Current_Database_Settings
+            .strDatabasePath = Me.txtDatabase.Text
+            .strAdminUsername = Me.txtAdminUsername.Text
+            .strAdminPassword = Me.txtAdminPassword.Text
+            .bolMergeAddressLines = Me.chkMergeAddressLines.Checked
+            .bolMergePhoneNumbers = Me.chkMergePhoneNumbers.Checked
+            .strExtensionPhone = Me.txtExtensionPhone.Text
+            .bolAddCountryCode = Me.chkAddCountryCode.Checked
+            .strCountryCode = Me.txtCountryCode.Text
+            .bolRemoveAreaCodeLeadingZeroes = Me.chkRemoveLeadingZeroes.Checked
+            .strRemoveAreaCodeLeadingZeroesException = Split(Me.txtRemoveAreaCodeException.Text, ",")
+            .strSalesHeading = Me.txtSalesOpportunitiesHeader.Text
+            .strNotesHeading = Me.txtNotesHeading.Text
+            .strHistoryHeading = Me.txtHistoryHeading.Text
+            .iConvertGroupsToCategories = Me.ComboWhatToPutInCategories.SelectedIndex
+            .bolAreaCodeDefaultEnabled = Me.chkDefaultAreaCode.Checked
+            .strAreaCodeToUse = Me.txtDefaultAreaCode.Text
+        End With
     End Sub
 
     Private Sub Update_Database_Settings(ByVal strFieldName As String, ByVal strNewField_Value As String, ByVal bolNewField_Value As Boolean, ByVal iNewFieldValue As Integer)
@@ -522,6 +527,7 @@ ErrorHandler:
         End With
 
         Close_Records(rsSettings)
+        Fill_Current_Database_Settings()
 
         bolAccessingDatabaseSettings = False
         ' This is cleared only after the full save, so later changes mark the settings dirty

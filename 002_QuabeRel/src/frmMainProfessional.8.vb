@@ -100,7 +100,7 @@ Partial Friend Class frmMainProfessional
                 If IsNumeric(txtBodyTextMaxSize.Text) = True Then
                     udb_recordsetTemp.Fields("iMaxSizeOfBodyText").Value = CInt(txtBodyTextMaxSize.Text)
                 End If
-                udb_recordsetTemp.Fields("FileAsUserOption").Value = 0
+                udb_recordsetTemp.Fields("FileAsUserOption").Value = ComboUserFileAsChoice.SelectedIndex
                 udb_recordsetTemp.Fields("Opportunities_To_Tasks_Enabled").Value = False
                 ' Sync Items
 
