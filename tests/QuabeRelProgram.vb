@@ -68,10 +68,7 @@ Friend Module QuabeRelProgram
     ' start creates it, logged in to a fresh sample database, the index tables and the Outlook
     ' stand-in's folders empty.
     Sub Fresh_Synchronization()
-        Set_Registration_And_Encryption_Variables(29)
-        Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\Active Setup\Installed Components", False)
-        Our_License_Manager.Create_Hidden_Key()
-        Our_License_Manager.UserRegistry5 = Our_License_Manager.VBarEncrypt(495)
+        Fresh_Evaluation()
         Log_In_To_Sample()
         ' Mapping fields (another test) turns Force Overwrite on; a user starts with it off.
         Main.chkIgnoreUpdateDates.Checked = False
@@ -79,6 +76,14 @@ Friend Module QuabeRelProgram
             Act_On_Records("Delete * from " & strTable, "test")
         Next
         IO.File.Delete(Path.Combine(Folder, "local", "OutlookStandIn", "Outlook.xml"))
+    End Sub
+
+    ' A new evaluation with its full counter, made by the first start's calls.
+    Sub Fresh_Evaluation()
+        Set_Registration_And_Encryption_Variables(29)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\Active Setup\Installed Components", False)
+        Our_License_Manager.Create_Hidden_Key()
+        Our_License_Manager.UserRegistry5 = Our_License_Manager.VBarEncrypt(495)
     End Sub
 
     ' Synchronize! on the screen that the Synchronize button opens; the deletion preview, when

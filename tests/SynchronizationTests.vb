@@ -85,8 +85,10 @@ Public Class SynchronizationTests
         Synchronize()
         Assert.Equal(89, Our_License_Manager.Counter_Remain)
 
-        Change_ACT_Contact(Carla, "TBL_CONTACT.JOBTITLE", "Partner", Now.AddMinutes(1))
-        Change_ACT_Contact("00000000-0000-0000-0000-000000001004", "TBL_CONTACT.JOBTITLE", "Partner", Now.AddMinutes(1))
+        ' Changed after the last run and before the next one, as in ACT!.
+        Set_User_Setting("Conversion_Date", Now.AddMinutes(-10))
+        Change_ACT_Contact(Carla, "TBL_CONTACT.JOBTITLE", "Partner", Now.AddMinutes(-5))
+        Change_ACT_Contact("00000000-0000-0000-0000-000000001004", "TBL_CONTACT.JOBTITLE", "Partner", Now.AddMinutes(-5))
         Do While Our_License_Manager.Counter_Remain > 1
             Our_License_Manager.Decrease_Counter()
         Loop
@@ -94,6 +96,13 @@ Public Class SynchronizationTests
         Assert.Equal(1, Counted().iOutlookContactsUpdated)
         Assert.Equal(0, Our_License_Manager.Counter_Remain)
         Assert.Contains("No eval convert quota left!", frmStatusFormDisplay.listErrorWarnings.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+
+        ' The refused change is sent once the counter allows it.
+        Fresh_Evaluation()
+        Synchronize()
+        Assert.Equal(1, Counted().iOutlookContactsUpdated)
+        Assert.Equal("Partner", Outlook_Contact(Carla).JobTitle)
+        Assert.Equal("Partner", Outlook_Contact("00000000-0000-0000-0000-000000001004").JobTitle)
     End Sub
 
     <Fact>

@@ -9,8 +9,8 @@ Partial Module Outlook_Modules
     ''' Synchronizes every user loaded into User_Database_Settings: logs in to ACT!, loads the field
     ''' map and the FileAs structure, starts Outlook when it isn't running and converts the ACT!
     ''' contacts that the user's filter selects. Stop (bolCancelConversion) ends the run between
-    ''' items; a run that was not stopped and took all the user's contacts (no -F or -GUID) moves
-    ''' the user's updater dates to its start.
+    ''' items; a run that was not stopped, took all the user's contacts (no -F or -GUID) and was
+    ''' refused no contact by the evaluation counter moves the user's updater dates to its start.
     ''' </summary>
     Public Sub Process_User_Contacts()
 
@@ -21,6 +21,7 @@ Partial Module Outlook_Modules
             If bolCancelConversion Then Exit For
             If Set_Up_User_Synchronization(iUserIndex) Then
                 Total_Records_To_Be_Deleted = 0
+                bolEvalConvertRefused = False
                 Contacts_In_Scope = New Dictionary(Of Guid, Act.Framework.Contacts.Contact)
                 If User_Database_Settings(iUserIndex).bolSyncContacts And User_Database_Settings(iUserIndex).iFilteringType <> ContactFilterType.DonotConvert Then
                     Synchronize_Contacts(iUserIndex)
@@ -31,7 +32,7 @@ Partial Module Outlook_Modules
                 Close_Activity_Synchronization_Database()
                 Close_Tasks_Synchronization_Database()
                 Report_Statistics(iUserIndex)
-                If Not (bolCancelConversion Or bolBackgroundConvertFromFile Or bolBackgroundGUIDProcessing) Then
+                If Not (bolCancelConversion Or bolBackgroundConvertFromFile Or bolBackgroundGUIDProcessing Or bolEvalConvertRefused) Then
                     Update_Conversion_Date_For_User(User_Database_Settings(iUserIndex).strACTUniqueID, dRunStart, Updater_DB_Contacts.Update_Contacts_And_Activities_Date)
                 End If
             End If
@@ -192,10 +193,12 @@ Error_Handler:
     End Sub
 
     ' Under an evaluation licence each contact converted to Outlook takes one off the licence
-    ' manager's counter; with none left, no more are converted.
+    ' manager's counter; with none left, no more are converted, and the run keeps the updater date.
+    Private bolEvalConvertRefused As Boolean
+
     Private Function Take_Evaluation_Convert() As Boolean
         If Not bolTemporary_License Then Return True
-        If Our_License_Manager.Counter_Remain <= 0 Then Return False
+        If Our_License_Manager.Counter_Remain <= 0 Then bolEvalConvertRefused = True : Return False
         Our_License_Manager.Decrease_Counter()
         Return True
     End Function
