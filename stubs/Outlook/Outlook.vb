@@ -84,7 +84,7 @@ Namespace Microsoft.Office.Interop.Outlook
         Friend Shared Function Current() As Store
             Dim strFile As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "OutlookStandIn", "Outlook.xml")
             If Shared_Store Is Nothing OrElse Shared_Store.strFile <> strFile Then
-                Shared_Store = New Store()
+                Shared_Store = New Store(strFile)
             ElseIf Written(strFile) <> Shared_Store.dWritten Then
                 Shared_Store.Load()
             End If
@@ -95,8 +95,8 @@ Namespace Microsoft.Office.Interop.Outlook
             Return If(IO.File.Exists(strFile), IO.File.GetLastWriteTimeUtc(strFile), Date.MinValue)
         End Function
 
-        Friend Sub New()
-            strFile = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "OutlookStandIn", "Outlook.xml")
+        Private Sub New(ByVal strStoreFile As String)
+            strFile = strStoreFile
             All.Add(New MAPIFolder(Me, 10, "Contacts"))
             All.Add(New MAPIFolder(Me, 9, "Calendar"))
             All.Add(New MAPIFolder(Me, 13, "Tasks"))
