@@ -77,6 +77,10 @@ Public Class CalendarTasksTests
         Assert.Equal("Meeting", board.@type)
         Assert.Equal(Anna, board.@contact)
         Assert.Equal(1, User_Database_Settings(0).Statistics.iACTCalendarAdded)
+
+        ' An index table that can't be opened is reported as not open.
+        Assert.False(Open_Activity_Synchronization_Database("Missing_Activities"))
+        Assert.False(Open_Tasks_Synchronization_Database("Missing_Tasks"))
     End Sub
 
 End Class

@@ -112,7 +112,14 @@ Public Class FieldMapTests
     <Fact>
     Public Sub The_field_map_is_shown_and_saved_as_CSV()
         Map("TBL_CONTACT.SPOUSENAME", "NickName")
-        Dim strFile As String = IO.Path.Combine(Folder, "map.csv")
+        ' A user property that is removed after a field was mapped to it.
+        Add_Outlook_Field("Region Code", Olly_Fields.olNumber, True)
+        Map("TBL_CONTACT.BIRTHDAY", "Region Code")
+        Main.ListNewOutlookFields.SelectedItems.Clear()
+        Outlook_Field("Region Code").Selected = True
+        Dialogs_Shown(Sub() Main.MenuItem21.PerformClick())
+        ' The name is typed without its extension.
+        Dim strFile As String = IO.Path.Combine(Folder, "map")
 
         Dialogs_Shown(Sub() Main.ShowFieldMap.PerformClick(),
             Sub(f As Form)
@@ -125,11 +132,12 @@ Public Class FieldMapTests
                 End If
             End Sub)
 
-        Dim lines() As String = IO.File.ReadAllLines(strFile)
+        Dim lines() As String = IO.File.ReadAllLines(strFile & ".csv")
         Assert.Equal("ACT! Field Name,Outlook Field Name,Outlook User Defined?", lines(0))
         Assert.Contains("Spouse,NickName,No", lines)
         Assert.Contains("Last Name,LastName,No", lines)
         Assert.Contains("Number of Employees,,-", lines)
+        Assert.Contains("Birth Date,Region Code,No", lines)
     End Sub
 
     Private Function All_Controls(ByVal parent As Control) As IEnumerable(Of Control)

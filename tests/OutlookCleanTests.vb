@@ -56,7 +56,8 @@ Public Class OutlookCleanTests
         Assert.Equal(d_ACT_BeginDate, Stored("Users", "Conversion_Date"))
         Assert.Equal(d_ACT_BeginDate, Stored("Users", "ActivitiesUpdaterDate"))
 
-        ' The next synchronization adds everything again.
+        ' A database can be opened after it, and the next synchronization adds everything again.
+        Log_In_To_Sample()
         Synchronize()
         Assert.Equal(11, Outlook_Items(10).Count)
     End Sub

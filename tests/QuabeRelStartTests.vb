@@ -60,6 +60,17 @@ Public Class QuabeRelStartTests
 
         Assert.Equal(bolUpdater, Stored("Users", "Contact_Updater_Enabled"))
         Assert.Equal(bolUpdater, Main.chkContactIntelligentUpdater.Checked)
+
+        ' A user with no row yet gets one, and the screen shows its stored values, not those of
+        ' the user shown before.
+        Const Bert As String = "00000000-0000-0000-0000-000000009999"
+        Main.chkSyncContacts.Checked = True
+        Main.txtCurrentUserID.Text = Bert
+        Main.Display_Selected_User(True)
+        Assert.False(Main.chkSyncContacts.Checked)
+        Act_On_Records("Delete * from Users where ACT_Item_ID = '" & Bert & "'", "test")
+        Main.txtCurrentUserID.Text = Anna
+        Main.Display_Selected_User(True)
     End Sub
 
     <Fact>

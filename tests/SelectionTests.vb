@@ -63,6 +63,18 @@ Public Class SelectionTests
         Assert.Equal({"Dan Dubois", "Eve Evans", "Frank Fischer", "Gina Garcia", "Hank Hill", "Jack Jones", "Kim Kowalski"}, Listed(ContactFilterType.ConvertFromLookup, "Convert_Lookup_ACT_Field_ID", "TBL_CONTACT.BUSINESS_POSTALCODE", "Convert_Lookup_Comparer", LookupComparer.Greate_Than, "Convert_Lookup_Field_Value", "60002", "Convert_Lookup_ACT_Field_Type", "n"))
         Assert.Equal({"Dan Dubois"}, Listed(ContactFilterType.ConvertFromLookup, "Convert_Lookup_ACT_Field_ID", "TBL_CONTACT.BUSINESS_LINE2", "Convert_Lookup_Comparer", LookupComparer.Non_Empty_Value, "Convert_Lookup_Field_Value", "", "Convert_Lookup_ACT_Field_Type", "s"))
         Assert.Empty(Listed(ContactFilterType.DonotConvert))
+
+        ' The group picker that Select Group opens: Select with no node chosen keeps it open, with
+        ' a node it hands the group to the main form.
+        Dim picker As New frmSelectGroup
+        picker.Show()
+        picker.TreeViewGroup.SelectedNode = Nothing
+        picker.SelectGroup.PerformClick()
+        Assert.True(picker.Visible)
+        picker.TreeViewGroup.SelectedNode = picker.TreeViewGroup.Nodes.Find("00000000-0000-0000-0000-000000002002", True).Single()
+        picker.SelectGroup.PerformClick()
+        Assert.Equal("Key Customers", Main.txtGroupSelected.Text)
+        Assert.Equal("00000000-0000-0000-0000-000000002002", Main.txtGroupID.Text)
     End Sub
 
 End Class

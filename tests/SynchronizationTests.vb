@@ -141,6 +141,12 @@ Public Class SynchronizationTests
         User_Database_Settings(0).strUserFileasBuildString = "<[FIRSTNAME] ><[Middle Name] ><[Last Name]>"
         Construct_FileAs_Structure(0)
         Assert.Equal("Carla Cortez", FileAs(0))
+        ' A "]" with no ">" after it is a syntax error, found at once and not after the walk to
+        ' the ">" has run out of numbers.
+        User_Database_Settings(0).strUserFileasBuildString = "<[FIRSTNAME] [Last Name]"
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        Assert.False(Construct_FileAs_Structure(0))
+        Assert.InRange(watch.Elapsed.TotalSeconds, 0, 2)
 
         ' A licensed copy writes the phone numbers and e-mail addresses that an evaluation leaves out.
         Dim item As Object = CreateObject("Outlook.Application").GetNamespace("MAPI").GetDefaultFolder(10).Items.Add()

@@ -103,8 +103,8 @@ Module RegistryRoutines
 #End Region
 
     ''' <summary>
-    ''' lngRootKey is ignored. Returns True only when GetValue on the HKEY_CURRENT_USER root finds
-    ''' something under strRegKeyPath. On an exception it shows a message box and returns False.
+    ''' lngRootKey is ignored. Returns True only when strRegKeyPath opens as a key under the
+    ''' HKEY_CURRENT_USER root. On an exception it shows a message box and returns False.
     ''' </summary>
     Public Function regDoes_Key_Exist(ByVal lngRootKey As Integer, _
                                      ByVal strRegKeyPath As String) As Boolean
@@ -115,12 +115,13 @@ Module RegistryRoutines
         strRegKeyPath1 = Registry.CurrentUser 'Default Registry Root to Current User
 
         Try
-            objAction = strRegKeyPath1.GetValue(strRegKeyPath) 'Returns Name (Value if there is a value)
+            objAction = strRegKeyPath1.OpenSubKey(strRegKeyPath) 'Returns the key, Nothing if it is missing
 
             If objAction Is Nothing Then
                 regDoes_Key_Exist = False
                 Exit Function
             Else
+                objAction.Close()
                 regDoes_Key_Exist = True
             End If
 
@@ -309,6 +310,7 @@ Module RegistryRoutines
             hk2 = hkParent.OpenSubKey(Act_Version_Regkey_String)
 
             objValue = hk2.GetValue("LastAppliedUpdateVersion")
+            hk2.Close()
 
 
             If objValue Is Nothing Then

@@ -117,7 +117,7 @@ Open_Records_Err:
             ' An unknown table type shows a message and returns False without creating anything.
             Case Else
                 MsgBox("Error on creating Index. Incorrect Table Type: " & iTableType)
-                Exit Function
+                GoTo Create_Index_Tablename_Exit
         End Select
         ' The table must exist before the two CREATE INDEX statements that follow.
         rstCurrentIndex.Execute(strQueryString)
@@ -135,6 +135,8 @@ Open_Records_Err:
         strError_Code = "CIT1003-B"
         Create_Index_Tablename = True
 Create_Index_Tablename_Exit:
+        ' Every path ends here, so the connection opened above is closed on each.
+        If rstCurrentIndex.State = ADODB.ObjectStateEnum.adStateOpen Then rstCurrentIndex.Close()
         Exit Function
 Create_Index_Tablename_Err:
         PCRM_Status_Handling_Module("Error at Create_Index_Tablename " & strError_Code & " Err Number: " & Err.Number & ", " & Err.Description, True, 0)
@@ -382,7 +384,7 @@ Get_ACT_Tasks_ID_From_EntryID_Err:
 
         rstActivitiesSyncDB = New ADODB.Recordset
         Dim iOpenReturn As Short = Open_Records(strActivityDatabase, ADODB.CursorLocationEnum.adUseServer, "Open Sync Activities:" & strActivityDatabase, rstActivitiesSyncDB)
-        Open_Activity_Synchronization_Database = CBool(iOpenReturn)
+        Open_Activity_Synchronization_Database = (iOpenReturn = 1)
 
         rstActivitiesSyncDB.Index = "idxACT_Item_ID"
 
@@ -417,7 +419,7 @@ Open_Activity_Synchronization_Database_Err:
 
         rstTasksSyncDB = New ADODB.Recordset
         Dim iOpenReturn As Short = Open_Records(strActivityDatabase, ADODB.CursorLocationEnum.adUseServer, "Open Sync Tasks:" & strActivityDatabase, rstTasksSyncDB)
-        Open_Tasks_Synchronization_Database = CBool(iOpenReturn)
+        Open_Tasks_Synchronization_Database = (iOpenReturn = 1)
 
         rstTasksSyncDB.Index = "idxACT_Item_ID"
 
@@ -949,7 +951,7 @@ Does_Outlook_Contact_Exist_Err:
             Err.Clear()
             Call Close_Contact_Index()
             Call Open_Contact_Index(iUserIndex)
-            GoTo LookForEntryID
+            Resume LookForEntryID
         End If
         Does_Outlook_Contact_Exist = False
         Resume Does_Outlook_Contact_Exist_Exit
@@ -1352,14 +1354,16 @@ Populate_User_Settings_Array_Err:
                 iEndLocation = InStr(iStartLocation, strFileAsString, "]")
                 If iEndLocation > 0 Then 'found one
                     iStartBracket = iStartLocation
-                    ' This walks left to find the "<". A "[" with no "<" before it makes Mid raise
-                    ' at position 0, and the run ends with Syntax Error 5.
+                    ' This walks left to find the "<" and right to find the ">". A "[" with no "<"
+                    ' before it makes Mid raise at position 0, and a "]" with no ">" after it raises
+                    ' past the end, so the run ends with Syntax Error 5.
                     Do While Not Mid(strFileAsString, iStartBracket, 1) = "<"
                         iStartBracket = iStartBracket - 1
                     Loop
                     iEndBracket = iEndLocation
                     Do While Not Mid(strFileAsString, iEndBracket, 1) = ">"
                         iEndBracket = iEndBracket + 1
+                        If iEndBracket > Len(strFileAsString) Then Throw New ArgumentOutOfRangeException("iEndBracket")
                     Loop
 
                     Try
@@ -1429,6 +1433,7 @@ Err_Set_Counters_The_Same_As_User_Exit:
 
 Err_Set_Counters_The_Same_As_User:
         Call PCRM_Status_Handling_Module("Error: Could not reset the user index counters. Err: " & Err.Description, True, 0)
+        Call Close_Records(rstUserSettings)
         GoTo Err_Set_Counters_The_Same_As_User_Exit
     End Sub
 

@@ -98,7 +98,9 @@ Module HTML_To_Text
                         Exit Do
                     End If
 
-                    If RemoveAllSpaces(IsCommented = (TagName = "!--")) Then
+                    ' Inside the body the name stops at the start of a comment, whose text the
+                    ' comment branch below passes over.
+                    If IsCommented And TagName = "!--" Then
                         Exit Do
                     End If
                 Loop
@@ -275,8 +277,9 @@ Module HTML_To_Text
                             End If
 
                             ' If the input ends before a closing row or table tag is found,
-                            ' formatted keeps its value from the previous row.
-                            If (spcCounter = Len(HTMLString)) Then
+                            ' formatted keeps its value from the previous row. A cell's look-ahead
+                            ' can already stand past the end.
+                            If (spcCounter >= Len(HTMLString)) Then
                                 Exit Do
                             End If
                             spcCounter = spcCounter + 1
@@ -571,7 +574,7 @@ Module HTML_To_Text
             ' Names not listed leave AsciiChar empty, so the entity produces no output.
             Select Case TestChar
                 Case "quot" 'quotation mark
-                    AsciiChar = ""
+                    AsciiChar = Chr(34)
                 Case "amp" 'ampersand
                     AsciiChar = "&"
                 Case "lt" 'less than
@@ -628,7 +631,7 @@ Module HTML_To_Text
                     AsciiChar = Chr(183)
                 Case "cedil" 'cedilla
                     AsciiChar = Chr(184)
-                Case "supl" 'superscript one
+                Case "sup1" 'superscript one
                     AsciiChar = Chr(185)
                 Case "ordm" 'masculine ordinal indicator
                     AsciiChar = Chr(186)

@@ -170,10 +170,12 @@ err_Is_Outlook_Standard_Field:
             strTextMessage = "CS1018"
             rstFieldMatch.MoveNext()
         Loop
+        Close_Records(rstFieldMatch)
         Exit Sub
 ' A failing row stops the load after a message box. Entries written before it stay in the array.
 err_Setup_Global_Array_Of_Fields_To_Convert:
         MsgBox("Error on Setup Global Array Of Fields To Convert. Error: " & Err.Description)
+        Close_Records(rstFieldMatch)
         Exit Sub
     End Sub
     ''' <summary>

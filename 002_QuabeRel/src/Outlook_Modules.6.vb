@@ -58,8 +58,11 @@ Partial Module Outlook_Modules
 
 Add_Outlook_Contact_To_ACT_Database_Exit:
         Exit Sub
-' Any error after this point also ends quietly, and the ACT contact created above is not removed.
+' Any error after this point is reported, and the ACT contact created above is removed again, so
+' the Outlook contact stays unpaired and is added at the next run instead of leaving a duplicate.
 Add_Outlook_Contact_To_ACT_Database_Error:
+        PCRM_Status_Handling_Module("Error on adding Outlook contact to ACT!. Error: " & Err.Description, True, 0)
+        If ACTContact IsNot Nothing Then ACTContact.Delete()
         Resume Add_Outlook_Contact_To_ACT_Database_Exit
     End Sub
 
@@ -132,6 +135,8 @@ Add_Outlook_Contact_To_ACT_Database_Error:
         On Error Resume Next
         Err.Clear()
 
+        ' A failed lookup leaves Nothing here, not the folder found before.
+        tmpFolder = Nothing
         tmpFolder = gOutlookNamespace.GetDefaultFolder(13)
         Get_Default_Folder_Step = "900016"
 
@@ -171,6 +176,8 @@ Add_Outlook_Contact_To_ACT_Database_Error:
         On Error Resume Next
         Err.Clear()
 
+        ' A failed lookup leaves Nothing here, not the folder found before.
+        tmpFolder = Nothing
         tmpFolder = gOutlookNamespace.GetDefaultFolder(9)
         Get_Default_Folder_Step = "900026"
 
@@ -247,6 +254,7 @@ lblExitHere:
 
 lblErrorHandler:
         MsgBox("Error: " & Get_Default_Folder_Step & " on Get_And_Set_Default_Outlook_Folders. Error: " & Err.Description)
+        Close_Records(rstUsers)
         Resume lblExitHere
 
     End Sub

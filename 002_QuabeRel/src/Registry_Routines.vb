@@ -86,10 +86,11 @@ Module Registry_Routines
         Dim oRootKey As RegistryKey = Registry.CurrentUser
 
         Try
-            myReg = oRootKey.GetValue(strRegKeyPath)
+            myReg = oRootKey.OpenSubKey(strRegKeyPath)
             If myReg Is Nothing Then
                 Return False
             Else
+                myReg.Close()
                 Return True
             End If
         Catch ex As Exception
@@ -325,7 +326,9 @@ AnErrorHasOccured:
                     ' already absent value a no-op rather than an error, so removing twice is
                     ' harmless. If the Run key itself is missing, OpenSubKey returns Nothing and
                     ' the call ends in the message box.
-                    Registry.CurrentUser.OpenSubKey(Microsoft_Startup_Run_Register, True).DeleteValue(BackgroundStartupRegister, False)
+                    Dim keyRun As RegistryKey = Registry.CurrentUser.OpenSubKey(Microsoft_Startup_Run_Register, True)
+                    keyRun.DeleteValue(BackgroundStartupRegister, False)
+                    keyRun.Close()
                 Catch ex As Exception
                     MsgBox("Error on Delete_Key_Value: " & ex.Message)
                 End Try
@@ -359,6 +362,7 @@ AnErrorHasOccured:
             strRegKeyPath = "SOFTWARE\ACT\Act7Updater"
             sysKey = oRoot.OpenSubKey(strRegKeyPath)
             myReg = sysKey.GetValue("LastAppliedUpdateVersion")
+            sysKey.Close()
             If myReg Is Nothing Then
                 Return 0
             Else

@@ -110,6 +110,7 @@ Module actLOGIN
                     frmValidateUserD.ShowDialog()
                     strACT_Username = frmValidateUserD.txtUsername.Text
                     strACT_Password = frmValidateUserD.txtPassword.Text
+                    frmValidateUserD.Dispose()
                     Try
                         If bolDebug_Mode = True Then
                             MsgBox("DBG30019: ACT_Login_With_Username_And_Password")
@@ -631,6 +632,7 @@ ErrorHandler:
         If bolBackgroundVerbose = True Then
             MsgBox("Error on List The Field Matches. Error: " & Err.Description)
         End If
+        Call Close_Records(rstFieldMatch)
         Resume PlainExit
 
     End Sub
@@ -779,10 +781,10 @@ ErrorHandler:
         End If
 
         strStatus = "300031b"
+        ' This is to reset the number of outlook fields stored in the database
+        ' so as not to over-ride the User fields defined in an A+ template.
+        iNumber_Of_User_Defined_Outlook_Fields = 0
         Do Until rstMyFields.EOF
-            ' This is to reset the number of outlook fields stored in the database
-            ' so as not to over-ride the User fields defined in an A+ template.
-            iNumber_Of_User_Defined_Outlook_Fields = 0
             With rstMyFields
                 Call Add_Outlook_Field(.Fields("Outlook_Field").Value, .Fields("Outlook_Field_Type").Value, True)
             End With

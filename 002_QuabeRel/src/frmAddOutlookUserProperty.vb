@@ -104,6 +104,7 @@ Friend Class frmAddOutlookUserProperty
                         txtOutlookUserField.Text = ""
                     Case Else
                         MsgBox("Invalid Type Chosen")
+                        Close_Records(Outlook_Fields)
                         Exit Sub
                 End Select
                 Outlook_Fields.Update()

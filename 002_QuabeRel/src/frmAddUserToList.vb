@@ -15,7 +15,7 @@ Public Class frmAddUserToList
             Exit Sub
         End If
         OpenFileDialog1.DefaultExt = "dbf"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then txtDatabasePath.Text = OpenFileDialog1.FileName
 L0:
         Exit Sub
 L1:

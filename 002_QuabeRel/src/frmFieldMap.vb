@@ -43,6 +43,9 @@ Public Class frmFieldMap
                         End If
                     End If
                 Next FieldCounter2
+                ' A name that is not in the list is no user defined field, so it gets a No too
+                ' and the field ID stays in its own column.
+                If CurrentSubItem.SubItems.Count = 2 Then CurrentSubItem.SubItems.Add("No")
             End If
             CurrentSubItem.SubItems.Add(Get_Item_From_Coded_String(CurrentItem.Tag, 1))
         Next FieldCounter
@@ -60,7 +63,7 @@ L1:
         Dim CurrentLine As String
         Dim TheLine As ListViewItem
 
-        SaveFile.DefaultExt = "*.csv"
+        SaveFile.DefaultExt = "csv"
         SaveFile.ShowDialog()
         If SaveFile.FileName.Length = 0 Then
             Exit Sub

@@ -409,6 +409,7 @@ ExitProc:
 Err_Handler:
         ' Errors are shown here and not passed on to the caller.
         MsgBox("Error on Add ACT Users To User Database. Error: " & Err.Description)
+        Close_Records(Dyn_Set)
         Resume ExitProc
     End Sub
     Private Sub TabControl2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)

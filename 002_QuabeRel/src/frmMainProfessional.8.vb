@@ -126,8 +126,8 @@ Partial Friend Class frmMainProfessional
                 udb_recordsetTemp.Requery()
             End If
         End If
-        ' Reached only when no error occurred; the error path resumes at Err_Routine and passes
-        ' over this close.
+        ' Reached only when no error occurred; the error path closes the recordset in the handler
+        ' and resumes at Err_Routine.
         Close_Records(udb_recordsetTemp)
 ' Both the normal path and the error handler end here, so the busy flag is always released and
 ' waiting calls can continue.
@@ -140,6 +140,7 @@ Err_Routine:
 Err_Handler:
         ' Resume clears the error state before the shared cleanup runs.
         MsgBox("Error on Update_User_Settings. Error: " & Err.Description)
+        Close_Records(udb_recordsetTemp)
         Resume Err_Routine
     End Sub
     Private Sub chkClearRecordBeforeUpdate_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)

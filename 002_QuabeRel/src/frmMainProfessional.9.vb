@@ -273,6 +273,9 @@ TryAgain:
                 ' Update saves the new row. Requery reloads the recordset before it is closed.
                 .Update()
                 .Requery()
+                ' The new row is then shown as a stored one is, so no control keeps the values of
+                ' the user shown before.
+                GoTo TryAgain
 
             End If
 
@@ -287,13 +290,13 @@ TryAgain:
 
         Exit Sub
 ErrorHandler:
-        ' The error is cleared before the retry, so the next attempt starts with no pending error.
-        Err.Clear()
-
-        ' Attempts one to four retry from TryAgain. The fifth failure shows a message instead.
-        If lngCounter < 5 Then GoTo TryAgain
+        ' Attempts one to four retry from TryAgain. Resume clears the error and leaves the handler,
+        ' so the next attempt starts with no pending error and its own errors come back here. The
+        ' fifth failure shows a message instead.
+        If lngCounter < 5 Then Resume TryAgain
 
         MsgBox("Error on Display User Information. Error: " & Err.Description)
+        Call Close_Records(oRs)
 
     End Sub
 

@@ -33,6 +33,7 @@ Form_Load_err:
         ' The dialog opens modally, and this form closes afterwards whatever the confirmation
         ' answer.
         objfrmOutlookCleanconfirmation.ShowDialog()
+        objfrmOutlookCleanconfirmation.Dispose()
         Close()
     End Sub
 

@@ -148,7 +148,8 @@ Public Class frmOutlookCleanConfirmation
         frmStatusFormDisplay.StatusBar1.Panels(1).Text = "Cleaning Done"
         Call MsgBox("Outlook Cleaning Done.")
         Me.Close()
-        frmStatusFormDisplay.Close()
+        ' Hidden, as the status form's own Close does, so later status messages still have a form.
+        frmStatusFormDisplay.Hide()
         Exit Sub
 
 ErrorCatch:

@@ -119,6 +119,7 @@ ErrorHandler:
         ' strUserID is "P10001" once assigned; errors raised before that add nothing to the
         ' message.
         PCRM_Status_Handling_Module("Error: " & strUserID & " on Process Contacts. Error: " & Err.Description, True, 0)
+        Close_Records(rstUsers)
         Resume L0
     End Sub
     Private Sub PictureStop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureStop.Click

@@ -71,7 +71,7 @@ Friend Class frmSelectContacts
             ' before any login is tried.
             If My.Computer.FileSystem.FileExists(frmMainInterface.txtDatabase.Text) = False Then
                 MsgBox("Database does not exist in the path. Cannot list.")
-                Exit Sub
+                GoTo ErrorHandler
             End If
 
             ' These fields are converted to Boolean implicitly, so a DBNull value raises an error
@@ -294,7 +294,7 @@ ErrorHandler2:
         If SaveFileDialog1 Is Nothing OrElse SaveFileDialog1.FileName = "" Then Exit Sub
         tmpDBFilePath = SaveFileDialog1.FileName
 
-        fs = New IO.FileStream(tmpDBFilePath, IO.FileMode.OpenOrCreate, IO.FileAccess.Write, IO.FileShare.Delete)
+        fs = New IO.FileStream(tmpDBFilePath, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.Delete)
         sw = New IO.StreamWriter(fs)
 
         For Each SelectedList In ListContacts.Items
@@ -314,6 +314,7 @@ ErrorHandler2:
         ' If the error happens before the file name is assigned, the path in this message is
         ' empty.
         MsgBox("Error on writing to file: " & tmpDBFilePath & "Error: " & Err.Description)
+        If fs IsNot Nothing Then fs.Close()
         Resume ErrorHandler
 
     End Sub

@@ -73,6 +73,9 @@ Public Class frmSelectGroup
                         ' nodes.
                         ParentNode = TreeViewGroup.Nodes.Find(actGroup.ParentID.ToString, True)
                         'Create node for this group one iteration thru database for the hierarchy level
+                        ' A group whose parent is not in the tree is left out, and its ID goes on no
+                        ' other node.
+                        actGroupNode = Nothing
                         actGroupNode = ParentNode(0).Nodes.Add(actGroup.ID.ToString, actGroup.Name)
                         actGroupNode.Tag = actGroup.ID.ToString
                         If Err.Number <> 0 Then
@@ -128,8 +131,9 @@ Fatal_Error:
     Private Sub SelectGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectGroup.Click
         'get selected node
         'on main interface find group name and put in
+        ' With no node selected there is nothing to return, and the form stays open.
+        If TreeViewGroup.SelectedNode Is Nothing Then Exit Sub
         GlobalVariables.frmMainInterface.txtGroupSelected.Text = TreeViewGroup.SelectedNode.Text
-        ' A node must be selected, because SelectedNode is Nothing otherwise.
         GlobalVariables.frmMainInterface.txtGroupID.Text = TreeViewGroup.SelectedNode.Tag
         Me.Close()
     End Sub
