@@ -21,7 +21,7 @@ Public Class frmPreviewSyncItems
     End Sub
 
     Private Sub ListItemsToBeDeleted_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListItemsToBeDeleted.Enter
-        ' The total is only refreshed when the list gains focus.
+        ' The total is refreshed when the list gains focus and after rows are removed with Delete.
         txtTotalItems.Text = "Total Items: " & ListItemsToBeDeleted.Items.Count
 
     End Sub
@@ -36,6 +36,7 @@ Public Class frmPreviewSyncItems
                 For Each thisListItem In ListItemsToBeDeleted.SelectedItems
                     ListItemsToBeDeleted.Items.Remove(thisListItem)
                 Next
+                txtTotalItems.Text = "Total Items: " & ListItemsToBeDeleted.Items.Count
 
             End If
         End If
