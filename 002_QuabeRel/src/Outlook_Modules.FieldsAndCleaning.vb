@@ -153,7 +153,7 @@ err_Is_Outlook_Standard_Field:
         ' load.
         ReDim Outlook_Fields_To_Convert(0)
 
-        Open_Records("Field_Match", 3, "Setup Global Array of Fields to convert", rstFieldMatch)
+        Open_Records("Field_Match", ADODB.CursorLocationEnum.adUseClient, "Setup Global Array of Fields to convert", rstFieldMatch)
         Do While Not rstFieldMatch.EOF
             strTextMessage = "CS1016"
             iNumber_Outlook_Fields = iNumber_Outlook_Fields + 1

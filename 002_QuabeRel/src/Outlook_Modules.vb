@@ -97,7 +97,7 @@ Partial Module Outlook_Modules
         'Will return BLANK string in the event of an error
         'AND
         'Will return the string portion of the requested item from strNodestring
-        On Error GoTo L1
+        On Error GoTo Err_Handler
         Dim iCounter As Integer
         Dim iNext_Data_Mark As Integer
         Dim iStart_Point As Integer
@@ -123,11 +123,11 @@ Partial Module Outlook_Modules
             ' the end is 13, so Mid(s, 12, 1) gives "b".
             Get_Item_From_Coded_String = Mid(strNodeString, iStart_Point + 5, iNext_Data_Mark - iStart_Point - 5)
         End If
-L0:
+Exit_Handler:
         Exit Function
-L1:
+Err_Handler:
         MsgBox("Error: " & Err().Description)
-        Resume L0
+        Resume Exit_Handler
     End Function
 
 End Module

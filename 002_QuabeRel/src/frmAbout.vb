@@ -91,8 +91,7 @@ Friend Class frmAbout
         Dim intResponse As Integer
 
         intResponse = MsgBox("This procedure will de-activate 123 Synchronizer on your computer." & vbCrLf & "Do you want to de-register this product locally and from the server?", vbYesNo, "License deregistration for 123 Synchronizer for ACT! and Outlook.")
-        ' 6 is the Yes result of MsgBox.
-        If intResponse = 6 Then
+        If intResponse = MsgBoxResult.Yes Then
 
             ' Only status 205 counts as success. Any other value reports failure and leaves the
             ' licence state untouched.

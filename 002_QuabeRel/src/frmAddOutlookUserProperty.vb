@@ -55,7 +55,7 @@ Friend Class frmAddOutlookUserProperty
         Dim Outlook_Fields As Recordset = New Recordset
         Dim tQuery As String
 
-        On Error GoTo L1
+        On Error GoTo Err_Handler
 
         ' This check runs before the empty test, so an empty name passes it and is then ignored.
         If InStr(txtOutlookUserField.Text, "[") > 0 Or InStr(txtOutlookUserField.Text, "]") > 0 Or InStr(txtOutlookUserField.Text, "_") > 0 Or InStr(txtOutlookUserField.Text, "#") > 0 Then
@@ -116,14 +116,14 @@ Friend Class frmAddOutlookUserProperty
 
             Close_Records(Outlook_Fields)
         End If
-L0:
+Exit_Handler:
         Exit Sub
-L1:
+Err_Handler:
         Close_Records(Outlook_Fields)
 
         MsgBox("Error on adding Outlook Field. Error: " & Err.Description)
-        ' Resume clears the error state before the exit at L0.
-        Resume L0
+        ' Resume clears the error state before the exit at Exit_Handler.
+        Resume Exit_Handler
 
     End Sub
 End Class

@@ -5,9 +5,9 @@ Public Class frmAddUserToList
     End Sub
 
     Private Sub SelectDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectDatabase.Click
-        ' Any runtime error jumps to L1, which resumes at L0 and exits, so failures show no
-        ' message.
-        On Error GoTo L1
+        ' Any runtime error jumps to Err_Handler, which resumes at Exit_Handler and exits, so
+        ' failures show no message.
+        On Error GoTo Err_Handler
 
         ' An expired license stops here, before the file dialog opens.
         If bolValidLicense = False Then
@@ -16,10 +16,10 @@ Public Class frmAddUserToList
         End If
         OpenFileDialog1.DefaultExt = "dbf"
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then txtDatabasePath.Text = OpenFileDialog1.FileName
-L0:
+Exit_Handler:
         Exit Sub
-L1:
-        Resume L0
+Err_Handler:
+        Resume Exit_Handler
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

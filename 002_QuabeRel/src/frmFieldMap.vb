@@ -9,7 +9,7 @@ Public Class frmFieldMap
         Dim CurrentItem As ListViewItem, CurrentSubItem As ListViewItem
 
         ' Any error shows a message and ends loading; rows already added stay in the list.
-        On Error GoTo L1
+        On Error GoTo Err_Handler
         'Get the field's that will be converted.
         If ListFieldItems.Items.Count > 0 Then
             TotalFields = ListFieldItems.Items.Count
@@ -49,11 +49,11 @@ Public Class frmFieldMap
             End If
             CurrentSubItem.SubItems.Add(Get_Item_From_Coded_String(CurrentItem.Tag, 1))
         Next FieldCounter
-L0:
+Exit_Handler:
         Exit Sub
-L1:
+Err_Handler:
         MsgBox("Error on generating field map. Error: " & Err.Description)
-        Resume L0
+        Resume Exit_Handler
     End Sub
 
     Private Sub SaveAsCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsCSV.Click
@@ -68,7 +68,7 @@ L1:
         If SaveFile.FileName.Length = 0 Then
             Exit Sub
         End If
-        On Error GoTo L1
+        On Error GoTo Err_Handler
         MyWriter = New System.IO.StreamWriter(SaveFile.FileName)
         'Save the column headers.
         CurrentLine = ""
@@ -106,13 +106,13 @@ L1:
             MyWriter.WriteLine(CurrentLine)
             CurrentLine = ""
         Next
-L0:
+Exit_Handler:
         ' Errors resume here too, so the file is closed on both paths.
         If MyWriter IsNot Nothing Then MyWriter.Close()
         Exit Sub
-L1:
+Err_Handler:
         MsgBox("Error on saving field map to file. Error: " & Err.Description)
-        Resume L0
+        Resume Exit_Handler
 
     End Sub
 

@@ -248,8 +248,7 @@ Err_Handler:
             Dim objContacts As Act.Framework.Contacts.ContactList
             objContacts = ACTFM.Contacts.GetContactsUsers(Nothing)
             If objContacts.Count > 0 Then
-                ' The value 2 is adUseServer, the same cursor location used for Database_Setting.
-                Open_Records("Users", 2, "Add ACT users for user database: 5", Dyn_Set)
+                Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "Add ACT users for user database: 5", Dyn_Set)
                 Dim objContact As Act.Framework.Contacts.Contact
                 Dim STRUserName_ACT As String
                 'Loop thru the list of users....

@@ -21,7 +21,7 @@ Partial Friend Class frmMainProfessional
         If rstUsers Is Nothing Then
             rstUsers = New ADODB.Recordset
         End If
-        Call Open_Records("Select * from Users", ADODB.CursorTypeEnum.adOpenDynamic, "Process Users", rstUsers)
+        Call Open_Records("Select * from Users", ADODB.CursorLocationEnum.adUseServer, "Process Users", rstUsers)
         Dim strErrorNumber As String
         Dim strSearchString As String
         ' Set before the first step that can fail, so the handler's message names this section.

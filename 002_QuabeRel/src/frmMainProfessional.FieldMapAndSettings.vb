@@ -146,7 +146,7 @@ RemoveProperty_Click_1_Error:
         ' For example, 12"3 becomes "12""3".
         strFind = "Select * From Field_Match Where ((Field_Match.ACT_Field_Number) = """ & Replace(strActFieldNumber, """", """""") & """);"
 
-        Open_Records(strFind, CursorTypeEnum.adOpenDynamic, "Update ACT Field Map", rsFieldMap)
+        Open_Records(strFind, CursorLocationEnum.adUseServer, "Update ACT Field Map", rsFieldMap)
         With rsFieldMap
             ' Field_Match keeps one row per ACT field number. A missing row is added, and an
             ' existing row is overwritten in place.
@@ -188,7 +188,7 @@ ErrorHandler:
 
         On Error GoTo ErrorHandler
 
-        Open_Records("Field_Match", CursorTypeEnum.adOpenDynamic, "Update ALL ACT Field Map", rsFieldMap)
+        Open_Records("Field_Match", CursorLocationEnum.adUseServer, "Update ALL ACT Field Map", rsFieldMap)
         With rsFieldMap
 
             .Index = "ACT_Field_Number"
@@ -438,7 +438,7 @@ ErrorHandler:
 
         bolAccessingDatabaseSettings = True
 
-        Open_Records("Database_Setting", CursorTypeEnum.adOpenDynamic, "Update Database Settings", rsSettings)
+        Open_Records("Database_Setting", CursorLocationEnum.adUseServer, "Update Database Settings", rsSettings)
         ' Database_Setting is treated as a single-row table. The first record is the one edited,
         ' and an empty table leaves everything unchanged.
         If rsSettings.RecordCount > 0 Then
@@ -491,7 +491,7 @@ ErrorHandler:
 
         bolAccessingDatabaseSettings = True
 
-        Open_Records("Database_Setting", CursorTypeEnum.adOpenDynamic, "Update Database Settings", rsSettings)
+        Open_Records("Database_Setting", CursorLocationEnum.adUseServer, "Update Database Settings", rsSettings)
         With rsSettings
             If .RecordCount > 0 Then
                 .Fields("Username").Value = Our_License_Manager.VBarEncrypt(Me.txtAdminUsername.Text)
@@ -558,7 +558,7 @@ ErrorHandler:
 
         bolAccessingUsersDatabase = True
 
-        Open_Records("Users", CursorTypeEnum.adOpenDynamic, "Update Users Settings", rsSettings)
+        Open_Records("Users", CursorLocationEnum.adUseServer, "Update Users Settings", rsSettings)
         ' Seek on the ACT_Item_ID index finds the user's row. An unknown user ID leaves EOF true
         ' and nothing is written.
         rsSettings.Index = "ACT_Item_ID"

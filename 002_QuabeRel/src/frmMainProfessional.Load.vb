@@ -32,12 +32,11 @@ Partial Friend Class frmMainProfessional
 
     Private Sub BrowseForDatabase_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BrowseForDatabase.Click
 
-        On Error GoTo Err_Renamed
-        ' Asks only when a database path is already set. Only Yes continues, because 7 is No and 2
-        ' is Cancel.
+        On Error GoTo Err_Handler
+        ' Asks only when a database path is already set. Only Yes continues.
         If Len(txtDatabase.Text) > 0 Then
             Dim response As MsgBoxResult = MsgBox("Reloading a different database will erase all user specific data. Do you want to continue?", MsgBoxStyle.YesNoCancel)
-            If response = 7 Or response = 2 Then
+            If response = MsgBoxResult.No Or response = MsgBoxResult.Cancel Then
                 Exit Sub
             End If
         End If
@@ -45,11 +44,11 @@ Partial Friend Class frmMainProfessional
         OpenFileDialog1.DefaultExt = "pad"
         OpenFileDialog1.Filter = "ACT Database Files (*.pad)|*.pad"
         OpenFileDialog1.ShowDialog()
-Exit_Renamed:
+Exit_Handler:
         Exit Sub
 ' Any error here leaves the handler without a message.
-Err_Renamed:
-        Resume Exit_Renamed
+Err_Handler:
+        Resume Exit_Handler
     End Sub
 
 	Private Sub Cancel_Click()
@@ -59,7 +58,7 @@ Err_Renamed:
 	End Sub
 
     Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        On Error GoTo Err_Renamed
+        On Error GoTo Err_Handler
         Dim response As Integer
         Dim Trial_Activation As Integer
         Dim strReseller_Page_Path As String
@@ -67,7 +66,7 @@ Err_Renamed:
         Dim strUsername As String
         Dim strLicenseKey As String
 
-        ' Breadcrumb for the error message at Err_Renamed. Keep it updated before each step so a
+        ' Breadcrumb for the error message at Err_Handler. Keep it updated before each step so a
         ' failure names the step it happened in.
         Dim strMain_Error_Name As String
         strMain_Error_Name = "frmMain 10001"
@@ -77,7 +76,7 @@ Err_Renamed:
         If bolDebug_Mode Then MsgBox("Form Load 1")
         frmMainInterface = Me
 
-        On Error GoTo Err_Renamed
+        On Error GoTo Err_Handler
         If bolDebug_Mode Then MsgBox("Form Load 2")
         ' In background mode the form stays hidden and progress goes to the status log instead.
         If bolBackgroundProcessing = False Then
@@ -124,7 +123,7 @@ Err_Renamed:
         End If
 
         ' Restores the normal handler so later failures report their breadcrumb.
-        On Error GoTo Err_Renamed
+        On Error GoTo Err_Handler
         strMain_Error_Name = "frmMain 10005-12"
         rstActivitiesSyncDB = New ADODB.Recordset
         strMain_Error_Name = "frmMain 10005-13"
@@ -387,7 +386,7 @@ Err_Renamed:
         Check_Background_Process(Val(Get_Application_Registry_Data(30)))
 
         ' An empty value means unchecked. Otherwise the text is converted to Boolean, and text
-        ' that cannot be converted jumps to Err_Renamed.
+        ' that cannot be converted jumps to Err_Handler.
         If Get_Application_Registry_Data(31) = "" Then
             MenuItem74.Checked = False
         Else
@@ -421,7 +420,7 @@ End_Load:
         strMain_Error_Name = "1000062-1"
 
         ' Unattended run. The MAPI helper is created by its registered ProgID, so a missing
-        ' registration ends in Err_Renamed. After the enabled users are processed, the tray form
+        ' registration ends in Err_Handler. After the enabled users are processed, the tray form
         ' and this form are closed.
         If bolBackgroundProcessing = True Then
             strMain_Error_Name = "1000062-2"
@@ -442,7 +441,7 @@ End_Load:
         Exit Sub
 ' Any load error marks the licence invalid. There is no Resume, so loading stops at the failing
 ' step.
-Err_Renamed:
+Err_Handler:
         bolValidLicense = False
         MsgBox("Error " & strMain_Error_Name & " on Form Load. Error: " & Err.Description)
 

@@ -29,7 +29,7 @@ TryAgain:
         Call Close_Records(oRs)
         oRs = New ADODB.Recordset
 
-        Call Open_Records("Users", ADODB.CursorTypeEnum.adOpenDynamic, "Display User Information 1", oRs)
+        Call Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "Display User Information 1", oRs)
         With oRs
 
             ' Seek works only after Index is set. The user row is found by its ACT_Item_ID, and

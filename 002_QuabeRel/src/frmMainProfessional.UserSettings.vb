@@ -31,7 +31,7 @@ Partial Friend Class frmMainProfessional
         ' Set before opening the table so any other call that checks the flag waits until this
         ' save finishes.
         bolAccessingUsersDatabase = True
-        Open_Records("Users", 2, "Update Users Settings", udb_recordsetTemp)
+        Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "Update Users Settings", udb_recordsetTemp)
         ' Seek uses the current index, so the index must be set before the call. When no row has
         ' this user ID, EOF is true and nothing is saved.
         udb_recordsetTemp.Index = "ACT_Item_ID"

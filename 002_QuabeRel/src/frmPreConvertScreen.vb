@@ -50,8 +50,8 @@ Public Class frmPreConvertScreen
         PictureStop.Visible = True
         ViewStatus.Visible = True
 
-        ' From here on any error is logged and resumes at L0, so the stop controls are still
-        ' hidden and "Synchronization Done." is still reported.
+        ' From here on any error is logged and resumes at Exit_Handler, so the stop controls are
+        ' still hidden and "Synchronization Done." is still reported.
         On Error GoTo ErrorHandler
         'Get a list of users which we will get their name and unique ID.
         'This is an odd code segment, but it works and can easily be 
@@ -63,7 +63,7 @@ Public Class frmPreConvertScreen
             rstUsers = New ADODB.Recordset
         End If
 
-        Open_Records("Users", 2, "Process Users", rstUsers)
+        Open_Records("Users", CursorLocationEnum.adUseServer, "Process Users", rstUsers)
         strUserID = "P10001"
         With rstUsers
             strCurrentUserID = frmMainInterface.txtCurrentUserID.Text
@@ -97,7 +97,7 @@ Public Class frmPreConvertScreen
         Process_User_Contacts()
 
 ' Reached both on success and from the error handler.
-L0:
+Exit_Handler:
         frmStatusFormDisplay.PictureStop.Visible = False
         PictureStop.Visible = False
         ViewStatus.Visible = False
@@ -120,7 +120,7 @@ ErrorHandler:
         ' message.
         PCRM_Status_Handling_Module("Error: " & strUserID & " on Process Contacts. Error: " & Err.Description, True, 0)
         Close_Records(rstUsers)
-        Resume L0
+        Resume Exit_Handler
     End Sub
     Private Sub PictureStop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureStop.Click
         Dim intReplyFromMessageBox As Integer

@@ -13,7 +13,7 @@ Public Class frmRetrieveUserFields
         Dim OutlookItem As Object
         Dim OutlookProperty As Object
 
-        On Error GoTo L1
+        On Error GoTo Err_Handler
 
         If gOutlookNamespace Is Nothing Then
             If Not Start_Outlook("", "") Then Exit Sub
@@ -34,12 +34,12 @@ Public Class frmRetrieveUserFields
         Next
         Close_Records(Outlook_Fields)
         MsgBox(ListFoundFields.Items.Count & " user properties added to the Outlook fields.")
-L0:
+Exit_Handler:
         Exit Sub
-L1:
+Err_Handler:
         Close_Records(Outlook_Fields)
         MsgBox("Error on retrieving Outlook user properties. Error: " & Err.Description)
-        Resume L0
+        Resume Exit_Handler
 
     End Sub
 

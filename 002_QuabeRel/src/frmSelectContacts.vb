@@ -56,7 +56,7 @@ Friend Class frmSelectContacts
         Dim strConvertLookupMatchKey As String
 		On Error GoTo ErrorHandler2
 
-        Open_Records("Users", 2, "Display User Information 1", rsMsg)
+        Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "Display User Information 1", rsMsg)
         ' Seek needs this index set first. Only the first row whose ACT_Item_ID equals
         ' strContactID is used, and EOF means no such user, so nothing is listed.
         rsMsg.Index = "ACT_Item_ID"

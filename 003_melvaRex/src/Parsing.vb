@@ -6,7 +6,7 @@ Module Parsing
     ''' returned; too few markers give "".
     ''' </summary>
     Public Function Get_Item_From_Coded_String(ByVal strNodeString, ByVal iItem_Number) As String
-        On Error GoTo err_Renamed
+        On Error GoTo Err_Handler
 
         Dim oPos As Object = 0
         Dim oPos_End As Object
@@ -28,11 +28,11 @@ Module Parsing
             Get_Item_From_Coded_String = Mid(strNodeString, CInt(oPos + 5), CInt((oPos_End - oPos) - 5))
         End If
 
-exit_Renamed:
+Exit_Handler:
         Exit Function
-err_Renamed:
+Err_Handler:
         MsgBox("Error: " & Err.Description)
-        Resume exit_Renamed
+        Resume Exit_Handler
     End Function
     Function clean_up_license(ByRef strString) As String
         Dim strTemp As String
