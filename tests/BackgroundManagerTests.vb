@@ -56,7 +56,7 @@ Public Class BackgroundManagerTests
         Manager.Show()
         Dim settings As New frmSettings
         settings.Show()
-        settings.ComboBox1.SelectedIndex = 2
+        settings.ComboFrequency.SelectedIndex = 2
         settings.chkExcludeWeekends.Checked = True
 
         Dim dBefore As Date = Now

@@ -110,12 +110,12 @@ Module RegistryRoutines
                                      ByVal strRegKeyPath As String) As Boolean
 
         Dim objAction As Object
-        Dim strRegKeyPath1 As RegistryKey
+        Dim oRootKey As RegistryKey
 
-        strRegKeyPath1 = Registry.CurrentUser 'Default Registry Root to Current User
+        oRootKey = Registry.CurrentUser 'Default Registry Root to Current User
 
         Try
-            objAction = strRegKeyPath1.OpenSubKey(strRegKeyPath) 'Returns the key, Nothing if it is missing
+            objAction = oRootKey.OpenSubKey(strRegKeyPath) 'Returns the key, Nothing if it is missing
 
             If objAction Is Nothing Then
                 regDoes_Key_Exist = False
@@ -143,13 +143,13 @@ Module RegistryRoutines
                                     ByVal strRegSubKey As String) As Object
         Dim strData As Object
         Dim objRegKey As RegistryKey
-        Dim strRegKeyPath1 As RegistryKey
+        Dim oRootKey As RegistryKey
 
-        strRegKeyPath1 = Registry.CurrentUser 'Default Registry Root to Current User
+        oRootKey = Registry.CurrentUser 'Default Registry Root to Current User
 
         Try
             'Open the Reg Key
-            objRegKey = strRegKeyPath1.OpenSubKey(strRegKeyPath)
+            objRegKey = oRootKey.OpenSubKey(strRegKeyPath)
 
             ' Query the SubKey of this Key's Value
             strData = objRegKey.GetValue(strRegSubKey)
@@ -188,16 +188,16 @@ Module RegistryRoutines
                                          ByVal strRegSubKey As String, _
                                          ByRef varRegData As Object)
 
-        Dim strRegKeyPath1 As RegistryKey
-        strRegKeyPath1 = Registry.CurrentUser 'Default Registry Root to Current User
+        Dim oRootKey As RegistryKey
+        oRootKey = Registry.CurrentUser 'Default Registry Root to Current User
 
         Try
             'Open or create the Reg Key
-            strRegKeyPath1 = strRegKeyPath1.CreateSubKey(strRegKeyPath)
+            oRootKey = oRootKey.CreateSubKey(strRegKeyPath)
 
             'Set the Registry Subkey Value
-            strRegKeyPath1.SetValue(strRegSubKey, varRegData)
-            strRegKeyPath1.Close()
+            oRootKey.SetValue(strRegSubKey, varRegData)
+            oRootKey.Close()
 
         Catch Err As Exception
             MsgBox("Error on Create_Key_Value: " & Err.Message)
@@ -211,41 +211,30 @@ Module RegistryRoutines
     ''' </summary>
     Public Function Get_Application_Registry_Data(ByRef Data_Number) As Object
         Dim lngRootKey As Integer
-        Dim strData As Object
         lngRootKey = HKEY_CURRENT_USER
-        strData = ""
 
         Select Case Data_Number
             Case 0
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, Our_Home_Directory)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, Our_Home_Directory)
             Case 1
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, Our_Backgrnd_Proc_Flg)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, Our_Backgrnd_Proc_Flg)
             Case 2
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncFreaquencyOption)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncFreaquencyOption)
             Case 3
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncExcludeWeekends)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncExcludeWeekends)
             Case 4
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncExcludeNightime)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncExcludeNightime)
             Case 6
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncTimeDueDate)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncTimeDueDate)
             Case 5
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncTimeOfDaySyncHours)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncTimeOfDaySyncHours)
             Case 7
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncTimeOfDaySyncMinutes)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncTimeOfDaySyncMinutes)
             Case 10
-                strData = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncBckEnabled)
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = regQuery_A_Key(lngRootKey, PersonalCRM1, SyncBckEnabled)
             Case Else
                 MsgBox("Get Registry " & Data_Number & " Failed.")
-                Get_Application_Registry_Data = strData
+                Get_Application_Registry_Data = ""
         End Select
     End Function
 

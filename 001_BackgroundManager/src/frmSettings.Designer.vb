@@ -20,13 +20,13 @@ Partial Class frmSettings
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.Label1 = New System.Windows.Forms.Label
-        Me.ComboBox1 = New System.Windows.Forms.ComboBox
+        Me.ComboFrequency = New System.Windows.Forms.ComboBox
         Me.chkNightSettings = New System.Windows.Forms.CheckBox
         Me.chkExcludeWeekends = New System.Windows.Forms.CheckBox
         Me.lblTimeOfDay = New System.Windows.Forms.Label
         Me.btnSaveSettings = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button
-        Me.ComboTimeOfDataHours = New System.Windows.Forms.ComboBox
+        Me.ComboTimeOfDayHours = New System.Windows.Forms.ComboBox
         Me.ComboTimeOfDayMinutes = New System.Windows.Forms.ComboBox
         Me.lblTimeDateheading = New System.Windows.Forms.Label
         Me.SuspendLayout()
@@ -41,14 +41,14 @@ Partial Class frmSettings
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Frequency"
         '
-        'ComboBox1
+        'ComboFrequency
         '
-        Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Items.AddRange(New Object() {"None", "Every 5 Minutes", "Every 15 Minutes", "Every 30 Minutes", "Every Hour", "Every 2 Hours", "Every 4 Hours", "Once a Day"})
-        Me.ComboBox1.Location = New System.Drawing.Point(12, 27)
-        Me.ComboBox1.Name = "ComboBox1"
-        Me.ComboBox1.Size = New System.Drawing.Size(296, 21)
-        Me.ComboBox1.TabIndex = 1
+        Me.ComboFrequency.FormattingEnabled = True
+        Me.ComboFrequency.Items.AddRange(New Object() {"None", "Every 5 Minutes", "Every 15 Minutes", "Every 30 Minutes", "Every Hour", "Every 2 Hours", "Every 4 Hours", "Once a Day"})
+        Me.ComboFrequency.Location = New System.Drawing.Point(12, 27)
+        Me.ComboFrequency.Name = "ComboFrequency"
+        Me.ComboFrequency.Size = New System.Drawing.Size(296, 21)
+        Me.ComboFrequency.TabIndex = 1
         '
         'chkNightSettings
         '
@@ -99,14 +99,14 @@ Partial Class frmSettings
         Me.btnCancel.Text = "Close"
         Me.btnCancel.UseVisualStyleBackColor = True
         '
-        'ComboTimeOfDataHours
+        'ComboTimeOfDayHours
         '
-        Me.ComboTimeOfDataHours.FormattingEnabled = True
-        Me.ComboTimeOfDataHours.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24"})
-        Me.ComboTimeOfDataHours.Location = New System.Drawing.Point(12, 103)
-        Me.ComboTimeOfDataHours.Name = "ComboTimeOfDataHours"
-        Me.ComboTimeOfDataHours.Size = New System.Drawing.Size(49, 21)
-        Me.ComboTimeOfDataHours.TabIndex = 8
+        Me.ComboTimeOfDayHours.FormattingEnabled = True
+        Me.ComboTimeOfDayHours.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24"})
+        Me.ComboTimeOfDayHours.Location = New System.Drawing.Point(12, 103)
+        Me.ComboTimeOfDayHours.Name = "ComboTimeOfDayHours"
+        Me.ComboTimeOfDayHours.Size = New System.Drawing.Size(49, 21)
+        Me.ComboTimeOfDayHours.TabIndex = 8
         '
         'ComboTimeOfDayMinutes
         '
@@ -133,13 +133,13 @@ Partial Class frmSettings
         Me.ClientSize = New System.Drawing.Size(355, 130)
         Me.Controls.Add(Me.lblTimeDateheading)
         Me.Controls.Add(Me.ComboTimeOfDayMinutes)
-        Me.Controls.Add(Me.ComboTimeOfDataHours)
+        Me.Controls.Add(Me.ComboTimeOfDayHours)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnSaveSettings)
         Me.Controls.Add(Me.lblTimeOfDay)
         Me.Controls.Add(Me.chkExcludeWeekends)
         Me.Controls.Add(Me.chkNightSettings)
-        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.ComboFrequency)
         Me.Controls.Add(Me.Label1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Name = "frmSettings"
@@ -151,13 +151,13 @@ Partial Class frmSettings
 
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboFrequency As System.Windows.Forms.ComboBox
     Friend WithEvents chkNightSettings As System.Windows.Forms.CheckBox
     Friend WithEvents chkExcludeWeekends As System.Windows.Forms.CheckBox
     Friend WithEvents lblTimeOfDay As System.Windows.Forms.Label
     Friend WithEvents btnSaveSettings As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
-    Friend WithEvents ComboTimeOfDataHours As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboTimeOfDayHours As System.Windows.Forms.ComboBox
     Friend WithEvents ComboTimeOfDayMinutes As System.Windows.Forms.ComboBox
     Friend WithEvents lblTimeDateheading As System.Windows.Forms.Label
 End Class
