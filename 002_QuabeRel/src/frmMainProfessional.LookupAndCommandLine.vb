@@ -79,7 +79,7 @@ Partial Friend Class frmMainProfessional
   ''' the whole command line.
   ''' </summary>
   Private Sub Parse_The_Command_Line()
-    Dim sing_Command_Line As Integer = 0
+    Dim iArgument_Index As Integer = 0
     'Determine if commands were passed into the application from the command line
     'On the main form so that variables are set right away in case user wants to sync in
     'the background in the same way that they can start and exit right away.
@@ -98,7 +98,7 @@ Partial Friend Class frmMainProfessional
           bolBackgroundConvertFromFile = True
           ' The loop still visits the value argument as an entry of its own. It has no effect
           ' there unless its text equals a switch.
-          strBackgroundFilename = My.Application.CommandLineArgs.Item(sing_Command_Line + 1)
+          strBackgroundFilename = My.Application.CommandLineArgs.Item(iArgument_Index + 1)
           If System.IO.File.Exists(strBackgroundFilename) = False Then
             PCRM_Status_Handling_Module("File on command line: " & strBackgroundFilename & " does not exist. Exiting!", True, 1)
             End
@@ -117,14 +117,14 @@ Partial Friend Class frmMainProfessional
           iBackgroundFilenameFullSyncFileAction = 2
         Case "-ID"
           bolBackgroundIDProcessing = True
-          strBackgroundIdToProcess = My.Application.CommandLineArgs.Item(sing_Command_Line + 1)
+          strBackgroundIdToProcess = My.Application.CommandLineArgs.Item(iArgument_Index + 1)
         Case "-GUID"
           bolBackgroundGUIDProcessing = True
-          strBackgroundGUIDToProcess = My.Application.CommandLineArgs.Item(sing_Command_Line + 1)
+          strBackgroundGUIDToProcess = My.Application.CommandLineArgs.Item(iArgument_Index + 1)
       End Select
-      ' Keep this increment after the Select. It makes sing_Command_Line the index of the current
-      ' argument, so Item(sing_Command_Line + 1) is the argument that follows it.
-      sing_Command_Line = sing_Command_Line + 1
+      ' Keep this increment after the Select. It makes iArgument_Index the index of the current
+      ' argument, so Item(iArgument_Index + 1) is the argument that follows it.
+      iArgument_Index = iArgument_Index + 1
     Next
 Command_Line_exit:
     Exit Sub
@@ -171,14 +171,13 @@ Command_Line_err:
     Dim rsOutlookFields As New ADODB.Recordset
     Dim strFilter As String
     Dim strOutlookField As String
-    Dim iIconCount As Integer
+    Dim iAnswer As Integer
     Dim objitem As System.Windows.Forms.ListViewItem
 
     On Error GoTo Button1_err
 
-    ' iIconCount only holds the MsgBox answer here.
-    iIconCount = MsgBox("This action will create and map Outlook custom fields for all unnasigned ACT! Fields. Do you want to continue?", MsgBoxStyle.YesNo)
-    If iIconCount = MsgBoxResult.No Then Exit Sub
+    iAnswer = MsgBox("This action will create and map Outlook custom fields for all unnasigned ACT! Fields. Do you want to continue?", MsgBoxStyle.YesNo)
+    If iAnswer = MsgBoxResult.No Then Exit Sub
     chkIgnoreUpdateDates.Checked = True
     Open_Records("Outlook_Fields", ADODB.CursorLocationEnum.adUseClient, "Quick Map:1", rsOutlookFields)
     For Each objitem In ListFieldsToConvert.Items

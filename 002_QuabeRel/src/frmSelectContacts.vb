@@ -47,7 +47,7 @@ Friend Class frmSelectContacts
 	''' cleanup.
 	''' </summary>
 	Public Sub List_Selected_Contacts_For_User(ByVal strContactID As String)
-        Dim rsMsg As New ADODB.Recordset
+        Dim rsUsers As New ADODB.Recordset
         Dim strConvertGroupName As String
         Dim bolConvertGroupSubgroups As Boolean
         Dim strConvertLookupValue As String
@@ -56,12 +56,12 @@ Friend Class frmSelectContacts
         Dim strConvertLookupMatchKey As String
 		On Error GoTo ErrorHandler2
 
-        Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "Display User Information 1", rsMsg)
+        Open_Records("Users", ADODB.CursorLocationEnum.adUseServer, "Display User Information 1", rsUsers)
         ' Seek needs this index set first. Only the first row whose ACT_Item_ID equals
         ' strContactID is used, and EOF means no such user, so nothing is listed.
-        rsMsg.Index = "ACT_Item_ID"
-        rsMsg.Seek(strContactID, ADODB.SeekEnum.adSeekFirstEQ)
-        If rsMsg.EOF = False Then
+        rsUsers.Index = "ACT_Item_ID"
+        rsUsers.Seek(strContactID, ADODB.SeekEnum.adSeekFirstEQ)
+        If rsUsers.EOF = False Then
             txtUserSelectedID.Text = strContactID
 
             StatusBar1.Panels(1).Text = "Opening Act Database ..."
@@ -76,9 +76,9 @@ Friend Class frmSelectContacts
 
             ' These fields are converted to Boolean implicitly, so a DBNull value raises an error
             ' and goes to ErrorHandler2.
-            bolIncludePrivateContacts = rsMsg.Fields("Convert_Private_Contacts").Value
-            bolIncludePrivateActivites = rsMsg.Fields("Include_Private_Activities").Value
-            bolMatchRecordManager = rsMsg.Fields("Match_Record_Manager_Field").Value
+            bolIncludePrivateContacts = rsUsers.Fields("Convert_Private_Contacts").Value
+            bolIncludePrivateActivites = rsUsers.Fields("Include_Private_Activities").Value
+            bolMatchRecordManager = rsUsers.Fields("Match_Record_Manager_Field").Value
 
             Dim ActUserName As String = frmMainInterface.txtAdminUsername.Text
             Dim ActUserPassword As String = frmMainInterface.txtAdminPassword.Text
@@ -91,24 +91,24 @@ Friend Class frmSelectContacts
                 StatusBar1.Panels(0).Text = "Total Contacts: 0"
             Else
                 ' New credentials from the login are written back to the user row, with the
-                ' password encrypted. This has to happen while rsMsg is still open, because every
+                ' password encrypted. This has to happen while rsUsers is still open, because every
                 ' branch below closes it.
                 If myLogin.bolLoginPasswordChanged Then
-                    rsMsg.Fields("UsernameLogin").Value = myLogin.strUsername
-                    rsMsg.Fields("Password").Value = Our_License_Manager.VBarEncrypt(myLogin.strPassword)
-                    rsMsg.Update()
+                    rsUsers.Fields("UsernameLogin").Value = myLogin.strUsername
+                    rsUsers.Fields("Password").Value = Our_License_Manager.VBarEncrypt(myLogin.strPassword)
+                    rsUsers.Update()
                 End If
 
                 ComboConversionType.SelectedIndex = -1
                 ' The stored Conversion_Type is used as a combo index, so it must lie within the
                 ' item list copied at Load. A value out of range raises an error here.
-                ComboConversionType.SelectedIndex = rsMsg.Fields("Conversion_Type").Value
+                ComboConversionType.SelectedIndex = rsUsers.Fields("Conversion_Type").Value
 
                 Dim strPrivateRecords As String
                 Dim bolListPrivateRecords As Boolean
                 Dim strMatchRecordManager As String
 
-                If rsMsg.Fields("Convert_Private_Contacts").Value = False Then
+                If rsUsers.Fields("Convert_Private_Contacts").Value = False Then
                     strPrivateRecords = "Include Private Records: False"
                     bolListPrivateRecords = False
                 Else
@@ -116,7 +116,7 @@ Friend Class frmSelectContacts
                     bolListPrivateRecords = True
                 End If
 
-                If rsMsg.Fields("Match_Record_Manager_Field").Value = False Then
+                If rsUsers.Fields("Match_Record_Manager_Field").Value = False Then
                     strMatchRecordManager = "Match Record Manager: False"
                 Else
                     strMatchRecordManager = "Match Record Manager: True"
@@ -126,7 +126,7 @@ Friend Class frmSelectContacts
                     Case ContactFilterType.ConvertAllContacts
                         txtSelectionCriteria.Text = "Synchronize All" & vbNewLine & strPrivateRecords & vbNewLine & strMatchRecordManager
 
-                        rsMsg.Close()
+                        rsUsers.Close()
 
                         'Display Selected Contacts
                         List_Selected_2005Contacts(ContactFilterType.ConvertAllContacts, "", ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
@@ -135,7 +135,7 @@ Friend Class frmSelectContacts
                         Dim bolIncludeRecordsWithCalendar As Boolean
                         bolIncludeRecordsWithCalendar = True
 
-                        rsMsg.Close()
+                        rsUsers.Close()
 
                         txtSelectionCriteria.Text = "Synchronize Calendar Only Contacts." & vbNewLine & strPrivateRecords & vbNewLine & strMatchRecordManager
                         'Create the conversion array of contacts with calendar only
@@ -145,20 +145,20 @@ Friend Class frmSelectContacts
                         List_Selected_2005Contacts(ContactFilterType.ConvertCalendarOnly, strFilterLabel, ActUserName, ActUserPassword, "", "", LookupComparer.Field_Value, "", bolListPrivateRecords, "", "")
 
                     Case ContactFilterType.ConvertGroupsOnly
-                        ' Every field a branch needs has to be read before rsMsg is closed,
+                        ' Every field a branch needs has to be read before rsUsers is closed,
                         ' because closed recordset fields cannot be read.
-                        strConvertGroupName = rsMsg.Fields("Conversion_Group_ID").Value
+                        strConvertGroupName = rsUsers.Fields("Conversion_Group_ID").Value
                         ' An empty group name lists nothing and only shows a prompt. A DBNull
                         ' value fails on the assignment above.
                         If strConvertGroupName.Length = 0 Then
                             MsgBox("Please set the group name for the user: " & ActUserName)
                             txtSelectionCriteria.Text = "Group name not set for group conversion."
-                            rsMsg.Close()
+                            rsUsers.Close()
                             ListContacts.Items.Clear()
                         Else
-                            bolConvertGroupSubgroups = rsMsg.Fields("Conversion_Group_Subgroups").Value
-                            txtSelectionCriteria.Text = "Group: " & rsMsg.Fields("Conversion_Group_Name").Value & vbNewLine & strPrivateRecords & vbNewLine & strMatchRecordManager
-                            rsMsg.Close()
+                            bolConvertGroupSubgroups = rsUsers.Fields("Conversion_Group_Subgroups").Value
+                            txtSelectionCriteria.Text = "Group: " & rsUsers.Fields("Conversion_Group_Name").Value & vbNewLine & strPrivateRecords & vbNewLine & strMatchRecordManager
+                            rsUsers.Close()
 
                             ListContacts.Items.Clear()
                             'Display Selected Contacts
@@ -167,7 +167,7 @@ Friend Class frmSelectContacts
 
                     Case ContactFilterType.ConvertOnlyPrivate
                         txtSelectionCriteria.Text = "Synchronize Private contacts only."
-                        rsMsg.Close()
+                        rsUsers.Close()
 
                         ListContacts.Items.Clear()
                         'Display Selected Contacts
@@ -176,10 +176,10 @@ Friend Class frmSelectContacts
                     Case ContactFilterType.ConvertFromFile
                         Dim strConvertFromFilename As String
 
-                        strConvertFromFilename = Check_For_DBNull_String_With_Value(rsMsg.Fields("Convert_Filename_File").Value)
+                        strConvertFromFilename = Check_For_DBNull_String_With_Value(rsUsers.Fields("Convert_Filename_File").Value)
                         txtSelectionCriteria.Text = "Synchronization of Contacts from File: " & strConvertFromFilename
 
-                        Close_Records(rsMsg)
+                        Close_Records(rsUsers)
                         ListContacts.Items.Clear()
 
                         ' When the file is missing, the list stays empty and the criteria text is
@@ -194,14 +194,14 @@ Friend Class frmSelectContacts
                     Case ContactFilterType.ConvertFromLookup
                         ' All five lookup settings are read here, before the Close on the line
                         ' below.
-                        strConvertLookupMatchKey = rsMsg.Fields("Convert_Lookup_ACT_Field_ID").Value
-                        strConvertLookupValue = rsMsg.Fields("Convert_Lookup_Field_Value").Value
-                        strConvertLookupCompKey = rsMsg.Fields("Convert_Lookup_Comparer").Value
+                        strConvertLookupMatchKey = rsUsers.Fields("Convert_Lookup_ACT_Field_ID").Value
+                        strConvertLookupValue = rsUsers.Fields("Convert_Lookup_Field_Value").Value
+                        strConvertLookupCompKey = rsUsers.Fields("Convert_Lookup_Comparer").Value
                         Dim Convert_Lookup_ACT_Field_Type As String
-                        Convert_Lookup_ACT_Field_Type = rsMsg.Fields("Convert_Lookup_ACT_Field_Type").Value
+                        Convert_Lookup_ACT_Field_Type = rsUsers.Fields("Convert_Lookup_ACT_Field_Type").Value
 
                         txtSelectionCriteria.Text = "Synchronization of Lookup."
-                        rsMsg.Close()
+                        rsUsers.Close()
 
                         ListContacts.Items.Clear()
                         'Display Selected Contacts
@@ -209,12 +209,12 @@ Friend Class frmSelectContacts
 
                     Case ContactFilterType.DonotConvert
                         txtSelectionCriteria.Text = "No Contact Sync Selected."
-                        rsMsg.Close()
+                        rsUsers.Close()
                         ListContacts.Items.Clear()
 
                     Case Else
                         txtSelectionCriteria.Text = "This filtering selection is not supported for viewing (Yet)."
-                        rsMsg.Close()
+                        rsUsers.Close()
                         ListContacts.Items.Clear()
 
                 End Select
@@ -223,10 +223,10 @@ Friend Class frmSelectContacts
         End If
 
 ' The normal path also falls through to this label. The status text is cleared and Close_Records
-' runs after every branch, including the ones that already closed rsMsg.
+' runs after every branch, including the ones that already closed rsUsers.
 ErrorHandler:
         StatusBar1.Panels(1).Text = ""
-        Close_Records(rsMsg)
+        Close_Records(rsUsers)
         Exit Sub
 
 ErrorHandler2:
