@@ -92,7 +92,7 @@ Add_Outlook_Contact_To_ACT_Database_Error:
         '----Contacts is olFolderContacts or 10
         '----tasks is olFolderTasks or 13
         Dim tmpFolder As Object
-        tmpFolder = gOutlookNamespace.GetDefaultFolder(10)
+        tmpFolder = gOutlookNamespace.GetDefaultFolder(olFolderContacts)
         Get_Default_Folder_Step = "90006"
 
         ' Folder type 10 is Contacts; the second attempt asks for the current user's shared
@@ -137,7 +137,7 @@ Add_Outlook_Contact_To_ACT_Database_Error:
 
         ' A failed lookup leaves Nothing here, not the folder found before.
         tmpFolder = Nothing
-        tmpFolder = gOutlookNamespace.GetDefaultFolder(13)
+        tmpFolder = gOutlookNamespace.GetDefaultFolder(olFolderTasks)
         Get_Default_Folder_Step = "900016"
 
         If tmpFolder Is Nothing Then
@@ -178,7 +178,7 @@ Add_Outlook_Contact_To_ACT_Database_Error:
 
         ' A failed lookup leaves Nothing here, not the folder found before.
         tmpFolder = Nothing
-        tmpFolder = gOutlookNamespace.GetDefaultFolder(9)
+        tmpFolder = gOutlookNamespace.GetDefaultFolder(olFolderCalendar)
         Get_Default_Folder_Step = "900026"
 
         If tmpFolder Is Nothing Then

@@ -258,9 +258,7 @@ SkipIt:
         'Add the Outlook fields to the other list
         frmMainInterface.ListNewOutlookFields.Items.Clear()
 
-        ' Account passes the literal 1 rather than an Olly_Fields constant. Add_Outlook_Field
-        ' gives 1 the code "k" only if no named constant ahead of it equals 1.
-        Call Add_Outlook_Field("Account", 1, False)
+        Call Add_Outlook_Field("Account", Olly_Fields.olText, False)
         Call Add_Outlook_Field("Anniversary", Olly_Fields.olDate, False)
         Call Add_Outlook_Field("AssistantName", Olly_Fields.olText, False)
         Call Add_Outlook_Field("AssistantTelephoneNumber", Olly_Fields.olText, False)

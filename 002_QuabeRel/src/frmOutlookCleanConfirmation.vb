@@ -48,9 +48,7 @@ Public Class frmOutlookCleanConfirmation
             If User_Database_Settings(0).User_Contacts_Database.Length > 0 Then
 
 10005:
-                ' Folder IDs 10, 9 and 13 are Outlook's default Contacts, Calendar and Tasks
-                ' folders.
-                Call Clean_Items_From_Outlook_Default_Folder(10, StatusBar1.Panels(1).Text)
+                Call Clean_Items_From_Outlook_Default_Folder(olFolderContacts, StatusBar1.Panels(1).Text)
 
 
 10010:
@@ -83,7 +81,7 @@ Public Class frmOutlookCleanConfirmation
                 Call Act_On_Records("Delete * from " & User_Database_Settings(0).strActivitiesDatabaseName, "frmoutlookClean 4")
 
 10045:
-                Call Clean_Items_From_Outlook_Default_Folder(9, StatusBar1.Panels(1).Text)
+                Call Clean_Items_From_Outlook_Default_Folder(olFolderCalendar, StatusBar1.Panels(1).Text)
 
 
             End If
@@ -97,7 +95,7 @@ Public Class frmOutlookCleanConfirmation
                 Call Act_On_Records("Delete * from " & User_Database_Settings(0).strTasksDatabaseName, "frmoutlookClean 5")
 10081:
 
-                Call Clean_Items_From_Outlook_Default_Folder(13, StatusBar1.Panels(1).Text)
+                Call Clean_Items_From_Outlook_Default_Folder(olFolderTasks, StatusBar1.Panels(1).Text)
 
 
             End If
@@ -117,7 +115,7 @@ Public Class frmOutlookCleanConfirmation
         If bolCleanBillingAndIndexesOnly = True Then
 
             StatusBar1.Panels(1).Text = "Cleaning up Contacts."
-            Clean_BillingInformation_From_Outlook_Folder(10, StatusBar1.Panels(1).Text)
+            Clean_BillingInformation_From_Outlook_Folder(olFolderContacts, StatusBar1.Panels(1).Text)
             StatusBar1.Panels(1).Text = "Cleaning up Contact Indexes."
             frmStatusFormDisplay.StatusBar1.Panels(1).Text = "Cleaning up Contact Indexes."
             Call Act_On_Records("Delete * from " & User_Database_Settings(0).User_Contacts_Database, "frmoutlookCleanConfirmation 1003-10")
@@ -126,7 +124,7 @@ Public Class frmOutlookCleanConfirmation
 
 
             StatusBar1.Panels(1).Text = "Cleaning up the Calendar Folder."
-            Clean_BillingInformation_From_Outlook_Folder(9, StatusBar1.Panels(1).Text)
+            Clean_BillingInformation_From_Outlook_Folder(olFolderCalendar, StatusBar1.Panels(1).Text)
             StatusBar1.Panels(1).Text = "Cleaning up Calendar Index."
             frmStatusFormDisplay.StatusBar1.Panels(1).Text = "Cleaning Up Calendar Index."
             Call Act_On_Records("Delete * from " & User_Database_Settings(0).strActivitiesDatabaseName, "frmoutlookClean 4-10")
@@ -134,7 +132,7 @@ Public Class frmOutlookCleanConfirmation
 
             'Clean the Tasks Folder In Outlook
             StatusBar1.Panels(1).Text = "Cleaning up the Tasks Folder."
-            Clean_BillingInformation_From_Outlook_Folder(13, StatusBar1.Panels(1).Text)
+            Clean_BillingInformation_From_Outlook_Folder(olFolderTasks, StatusBar1.Panels(1).Text)
             StatusBar1.Panels(1).Text = "Cleaning up Todo's Indexes."
             frmStatusFormDisplay.StatusBar1.Panels(1).Text = "Cleaning Tasks Index."
             Call Act_On_Records("Delete * from " & User_Database_Settings(0).strTasksDatabaseName, "frmoutlookClean 5-10")
