@@ -368,8 +368,7 @@ AnErrorHasOccured:
             Else
                 ' Only the first character is kept, e.g. a stored "7.0.1" gives 7. A missing key,
                 ' an empty string or a non-digit first character ends in the Catch and gives 0.
-                Get_ACT_Version_Number = CShort(CInt(Left(CStr(myReg), 1)))
-                Return Get_ACT_Version_Number
+                Return CShort(Left(CStr(myReg), 1))
             End If
 
         Catch ex As Exception
