@@ -34,12 +34,12 @@ Public Class frmEvalConformity
                          "%20"), True)
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Purchase.Click
+    Private Sub Purchase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Purchase.Click
         'Purchase
         Display_HTML_Page(Reseller_Pages.strReseller_Purchase_Page_1_Users, True)
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Contact.Click
+    Private Sub Contact_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Contact.Click
         Display_HTML_Page("http://www.vendor.example/contactus.htm", True)
     End Sub
 

@@ -420,7 +420,7 @@ Err_Handler:
     ''' This is wired to Click, not SelectedIndexChanged, so a selection changed with the keyboard
     ''' does not move the highlight.
     ''' </summary>
-    Private Sub ListFieldsToConvert_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListFieldsToConvert.Click
+    Private Sub ListFieldsToConvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListFieldsToConvert.Click
         On Error GoTo Err_Handler
         ' The previous item is set back to black on white before the new one is highlighted, so
         ' only one item looks selected.

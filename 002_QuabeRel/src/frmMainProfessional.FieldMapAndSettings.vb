@@ -36,7 +36,7 @@ Partial Friend Class frmMainProfessional
 		End If
 	End Sub
 	
-	Private Sub ListNewOutlookFields_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListNewOutlookFields.Click
+	Private Sub ListNewOutlookFields_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListNewOutlookFields.Click
 		
 		' The last clicked Outlook field becomes the target for AddOutlookField. Under Mono the
 		' Click also comes after a context menu has removed the selected field.

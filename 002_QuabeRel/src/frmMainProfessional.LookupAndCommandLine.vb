@@ -265,7 +265,7 @@ Button1_err:
     MsgBox("Error on adding Outlook Field. Error: " & Err.Description)
     Resume Button1_exit
   End Sub
-  Private Sub bolAbreviateTags_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAbreviateTags.CheckedChanged
+  Private Sub chkAbreviateTags_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAbreviateTags.CheckedChanged
     If GlobalVariables.bolFirstTimeUp = False Then bolUserSettingsChanged = True
   End Sub
   Private Sub dContactUpdaterDate_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dContactUpdaterDate.VisibleChanged

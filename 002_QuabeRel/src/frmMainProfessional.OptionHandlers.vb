@@ -120,7 +120,7 @@ Partial Friend Class frmMainProfessional
     ''' Despite its name, this handles txtAdminUsername and marks database settings, not user
     ''' settings.
     ''' </summary>
-    Private Sub txtACTUsername_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAdminUsername.TextChanged
+    Private Sub txtAdminUsername_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAdminUsername.TextChanged
         If bolFirstTimeUp = False Then
             bolDatabaseSettingsChanged = True
         End If
@@ -333,7 +333,7 @@ ErrorHandler:
     ''' the handler swallows it, and the previous row keeps its reset colors while
     ''' Current_Field_To_Convert still points at it.
     ''' </summary>
-    Private Sub ListFieldsToConvert_SelectedIndexChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListFieldsToConvert.SelectedIndexChanged
+    Private Sub ListFieldsToConvert_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListFieldsToConvert.SelectedIndexChanged
         On Error GoTo ErrorHandler
 
         If Not Current_Field_To_Convert Is Nothing Then
@@ -381,7 +381,7 @@ ErrorHandler:
         If rtnLoginRecord.bolLoginSuccess = True Then
             MsgBox("Login succeeded!")
 
-            ' Setting txtAdminUsername.Text here also raises txtACTUsername_TextChanged, which
+            ' Setting txtAdminUsername.Text here also raises txtAdminUsername_TextChanged, which
             ' sets bolDatabaseSettingsChanged outside start-up. Both flags can end up set by one
             ' login test.
             If rtnLoginRecord.bolLoginPasswordChanged = True Then
@@ -435,7 +435,7 @@ ErrorHandler:
     Private Sub MenuItem17_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub ListNewOutlookFields_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListNewOutlookFields.SelectedIndexChanged
+    Private Sub ListNewOutlookFields_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListNewOutlookFields.SelectedIndexChanged
     End Sub
 
     Private Sub txtIgnoreAttachmentList_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -815,7 +815,7 @@ ErrorHandler:
         End If
     End Sub
 
-    Private Sub txtMaxActivities_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBodyTextMaxSize.TextChanged
+    Private Sub txtBodyTextMaxSize_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBodyTextMaxSize.TextChanged
         If bolFirstTimeUp = False Then
             bolUserSettingsChanged = True
         End If

@@ -415,13 +415,13 @@ Partial Friend Class frmMainProfessional
 
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkActivitiesFilterEnabled.CheckedChanged
+    Private Sub chkActivitiesFilterEnabled_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkActivitiesFilterEnabled.CheckedChanged
 
         If bolFirstTimeUp = False Then bolUserSettingsChanged = True
 
     End Sub
 
-    Private Sub DateTimePicker1_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DActivitiesFilterDate.ValueChanged
+    Private Sub DActivitiesFilterDate_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DActivitiesFilterDate.ValueChanged
 
         If bolFirstTimeUp = False Then bolUserSettingsChanged = True
 
@@ -447,13 +447,13 @@ Partial Friend Class frmMainProfessional
 
     End Sub
 
-    Private Sub dLastConversionDate_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles dContactUpdaterDate.ValueChanged
+    Private Sub dContactUpdaterDate_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles dContactUpdaterDate.ValueChanged
 
         If bolFirstTimeUp = False Then bolUserSettingsChanged = True
 
     End Sub
 
-    Private Sub chkIntelligentUpdater_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkContactIntelligentUpdater.CheckedChanged
+    Private Sub chkContactIntelligentUpdater_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkContactIntelligentUpdater.CheckedChanged
 
         If bolFirstTimeUp = False Then bolUserSettingsChanged = True
 
@@ -821,7 +821,7 @@ GetFilenameErrors:
 
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkGroupOnlyRemoveA2O.CheckedChanged
+    Private Sub chkGroupOnlyRemoveA2O_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkGroupOnlyRemoveA2O.CheckedChanged
 
         If bolFirstTimeUp = False Then bolUserSettingsChanged = True
 

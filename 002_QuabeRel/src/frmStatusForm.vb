@@ -44,7 +44,7 @@ Friend Class frmStatusForm
     End Property
 #End Region
 
-    Private Sub Picture1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PictureStop.Click
+    Private Sub PictureStop_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PictureStop.Click
         Dim answer As DialogResult
         answer = MsgBox("Do you want to cancel the conversion?", MsgBoxStyle.YesNo)
         If answer = MsgBoxResult.Yes Then

@@ -45,10 +45,10 @@ Public Class frmSystemTray
     End Sub
 
     ''' <summary>
-    ''' This handles menuItem2, the exit entry. The tray icon is removed only when the conversion is
-    ''' cancelled, so a conversion that goes on can still be shown or stopped.
+    ''' The exit entry. The tray icon is removed only when the conversion is cancelled, so a
+    ''' conversion that goes on can still be shown or stopped.
     ''' </summary>
-    Private Sub menuItem3_Click(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles menuItem2.Click
+    Private Sub menuItem2_Click(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles menuItem2.Click
         Dim answer As MsgBoxResult
         answer = MsgBox("Do you want to cancel the conversion?", MsgBoxStyle.YesNo)
         If answer = MsgBoxResult.Yes Then
