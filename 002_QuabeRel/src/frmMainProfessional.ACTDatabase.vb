@@ -1,5 +1,4 @@
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Logs on to the ACT! database file and saves the file name, encrypted login and current user

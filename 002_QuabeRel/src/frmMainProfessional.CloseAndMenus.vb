@@ -3,7 +3,6 @@ Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Loads the Users table, keeps the current user's settings in slot 0, builds a name and ID

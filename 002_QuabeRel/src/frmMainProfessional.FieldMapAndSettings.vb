@@ -6,7 +6,6 @@ Imports System.IO
 Imports SvcResizer
 Imports ADODB
 Partial Friend Class frmMainProfessional
-	Inherits System.Windows.Forms.Form
 	
 	'Current ACT! item selected in Settings Fields Management
 	

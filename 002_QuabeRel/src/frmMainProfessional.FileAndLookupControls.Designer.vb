@@ -1,5 +1,4 @@
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
 
 #Region "Windows Form Designer generated code "
 

@@ -1,5 +1,4 @@
 Partial Friend Class frmMainProfessional
-	Inherits System.Windows.Forms.Form
 
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.  

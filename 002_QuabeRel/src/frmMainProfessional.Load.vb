@@ -10,7 +10,6 @@ Imports Microsoft.Win32
 Imports System.IO
 
 Partial Friend Class frmMainProfessional
-	Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Creates a new form when none exists or the last one was disposed, so callers always get a

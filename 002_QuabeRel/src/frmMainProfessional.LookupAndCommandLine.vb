@@ -1,5 +1,4 @@
 Partial Friend Class frmMainProfessional
-  Inherits System.Windows.Forms.Form
 
 #Region "Variable Declarations"
 #End Region

@@ -5,7 +5,6 @@ Imports System
 Imports System.Drawing
 Imports System.Drawing.Printing
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code"
     ''' <summary>
     ''' The class is Friend, so Public and Friend fields here are both reachable only inside this

@@ -10,7 +10,6 @@ Imports Act.Shared
 Imports ADODB
 Imports QuabeRel.COMAddinSettings
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
 
     Private Sub chkConvertCalls_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkConvertCalls.CheckedChanged
         If bolFirstTimeUp = False Then

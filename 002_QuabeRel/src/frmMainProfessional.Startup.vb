@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
 
     <System.STAThread()> _
     Public Shared Sub Main()

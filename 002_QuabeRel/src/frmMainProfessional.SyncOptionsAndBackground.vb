@@ -6,7 +6,6 @@ Imports System.Data.SqlClient
 imports Microsoft.Win32
 Imports Microsoft.Office.Interop.Outlook
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
 #Region " Windows Form Designer generated code "
 
 #End Region

@@ -1,5 +1,4 @@
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Loads the settings row for strUserID from the Users table into the screen controls. If no
     ''' row has that ID, it adds one with default values and shows those defaults instead.

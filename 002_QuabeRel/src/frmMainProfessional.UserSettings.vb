@@ -3,7 +3,6 @@ Option Explicit On
 
 Imports Microsoft.VisualBasic.Compatibility
 Partial Friend Class frmMainProfessional
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Writes every contact, activity, task and sync option from the form to the current user's row
